@@ -1,0 +1,63 @@
+Partial Class Hlavni
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RBFakP As System.Windows.Forms.RadioButton
+    Friend WithEvents RBFakV As System.Windows.Forms.RadioButton
+    Friend WithEvents ChBAtributy As System.Windows.Forms.CheckBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents ChBHead As System.Windows.Forms.CheckBox
+    Friend WithEvents LHead As System.Windows.Forms.Label
+    Friend WithEvents LZpuUhr As System.Windows.Forms.Label
+    Friend WithEvents Ltxt17 As System.Windows.Forms.Label
+    Friend WithEvents Ltxt16 As System.Windows.Forms.Label
+    Friend WithEvents LDatDUZP As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents LVarSym As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents LDatSpl As System.Windows.Forms.Label
+    Friend WithEvents GBHeadItem As System.Windows.Forms.GroupBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents LItemXml As System.Windows.Forms.Label
+    Friend WithEvents RBOprDoklP As System.Windows.Forms.RadioButton
+    Friend WithEvents RBProformaFP As System.Windows.Forms.RadioButton
+    Friend WithEvents RBZavazekP As System.Windows.Forms.RadioButton
+    Friend WithEvents RBZalFP As System.Windows.Forms.RadioButton
+    Friend WithEvents RBVruboP As System.Windows.Forms.RadioButton
+    Friend WithEvents RBPenaleV As System.Windows.Forms.RadioButton
+    Friend WithEvents RBOprDoklV As System.Windows.Forms.RadioButton
+    Friend WithEvents RBOstPohlV As System.Windows.Forms.RadioButton
+    Friend WithEvents RBProformaFV As System.Windows.Forms.RadioButton
+    Friend WithEvents RBZalFV As System.Windows.Forms.RadioButton
+    Friend WithEvents RBVruboV As System.Windows.Forms.RadioButton
+    Friend WithEvents ChBCisDoklNeimport As System.Windows.Forms.CheckBox
+    Friend WithEvents RBProdejka As System.Windows.Forms.RadioButton
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents ChBHeadCol As System.Windows.Forms.CheckBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents ChBVynechRowBezKodu As System.Windows.Forms.CheckBox
+    Friend WithEvents BFirmy As PJControls.PJButton
+    Friend WithEvents BNastav As PJControls.PJButton
+    Friend WithEvents TBVybSou As PJControls.PJTextBox
+    Friend WithEvents BVybSou As PJControls.PJButton
+    Friend WithEvents TBList As PJControls.PJTextBox
+    Friend WithEvents NUDPorList As PJControls.PJNumericUpDown
+    Friend WithEvents TBOddel As PJControls.PJTextBox
+    Friend WithEvents CBKodovani As PJControls.PJComboBox
+    Friend WithEvents BLoadFile As PJControls.PJButton
+    Friend WithEvents CBSablona As PJControls.PJComboBox
+    Friend WithEvents TBCenSkp As PJControls.PJTextBox
+    Friend WithEvents TBItemElement As PJControls.PJTextBox
+    Friend WithEvents NUDHeadRow As PJControls.PJNumericUpDown
+    Friend WithEvents NUDHeadCol As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCisFak As PJControls.PJNumericUpDown
+    Friend WithEvents NUDText As PJControls.PJNumericUpDown
+    Friend WithEvents NUDVarSym As PJControls.PJNumericUpDown
+    Friend WithEvents NUDZpuUhr As PJControls.PJNumericUpDown
+    Friend WithEvents NUDDatVys As PJControls.PJNumericUpDown
+    Friend WithEvents NUDStr As PJControls.PJNumericUpDown
+    Friend WithEvents NUDDatDuzp As PJControls.PJNumericUpDown
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class Hlavni
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents NUDDatSplat As PJControls.PJNumericUpDown
+    Friend WithEvents NUDZak As PJControls.PJNumericUpDown
+    Friend WithEvents CBZpusZaokr As PJControls.PJComboBox
+    Friend WithEvents NUDIco As PJControls.PJNumericUpDown
+    Friend WithEvents NUDOdRow As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCutRow As PJControls.PJNumericUpDown
+    Friend WithEvents NUDDokl As PJControls.PJNumericUpDown
+    Friend WithEvents TBDokl As PJControls.PJTextBox
+    Friend WithEvents NUDCenaZaMjProdej As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCelkem0DPHProdej As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCelkem1SnizProdej As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCelkem2SnizProdej As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCelkemPlneDPHProdej As PJControls.PJNumericUpDown
+    Friend WithEvents NUDDph As PJControls.PJNumericUpDown
+    Friend WithEvents TBDph0 As PJControls.PJTextBox
+    Friend WithEvents TBDph1 As PJControls.PJTextBox
+    Friend WithEvents TBDph2 As PJControls.PJTextBox
+    Friend WithEvents TBDphHigh As PJControls.PJTextBox
+    Friend WithEvents CBFirma As PJControls.PJComboBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents NUDKodZas As PJControls.PJNumericUpDown
+    Friend WithEvents NUDEan As PJControls.PJNumericUpDown
+    Friend WithEvents NUDNazZas As PJControls.PJNumericUpDown
+    Friend WithEvents NUDMj As PJControls.PJNumericUpDown
+    Friend WithEvents NUDMnozs As PJControls.PJNumericUpDown
+    Friend WithEvents NUDSkladCleneni As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCenaZaMj As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCelkem0DPH As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCelkemPlneDPH As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCelkem2Sniz As PJControls.PJNumericUpDown
+    Friend WithEvents NUDCelkem1Sniz As PJControls.PJNumericUpDown
+    Friend WithEvents TBIntPoznamka As PJControls.PJTextBox
+    Friend WithEvents TBDatum As PJControls.PJTextBox
+    Friend WithEvents CBSklad As PJControls.PJComboBox
+    Friend WithEvents BSklad As PJControls.PJButton
+    Friend WithEvents CBAdr As PJControls.PJComboBox
+    Friend WithEvents BAdresa As PJControls.PJButton
+    Friend WithEvents CBStred As PJControls.PJComboBox
+    Friend WithEvents BStred As PJControls.PJButton
+    Friend WithEvents CBZak As PJControls.PJComboBox
+    Friend WithEvents BZak As PJControls.PJButton
+    Friend WithEvents BAktAdrSkl As PJControls.PJButton
+    Friend WithEvents BKopieSabl As PJControls.PJButton
+    Friend WithEvents BRenameSabl As PJControls.PJButton
+    Friend WithEvents BDelSabl As PJControls.PJButton
+    Friend WithEvents BSaveSabl As PJControls.PJButton
+    Friend WithEvents BSaveDokl As PJControls.PJButton
+    Friend WithEvents BClose As PJControls.PJButton
+End Class
