@@ -41,7 +41,7 @@ Musí být zadán název Listu v importovaném souboru.")
             r.SetToolTip(.RBObjVyd, "Vybere import dokladu - objednávka vydaná.")
             r.SetToolTip(.RBObjPri, "Vybere import dokladu - objednávka přijatá.")
             r.SetToolTip(.RBInventura, "Vybere import dokladu - inventární seznam.")
-            r.SetToolTip(.RBInventura, "Vybere import dokladu - prodejka.")
+            r.SetToolTip(.RBProdejka, "Vybere import dokladu - prodejka.")
             r.SetToolTip(.CBSablona, "Zda zadáte název nové šablony nebo můžete vybrat z uložených šablon.")
 
             r.SetToolTip(.NUDOdRow, "Od kterého řádku v souboru započne import (včetně hlavičky).

@@ -96,7 +96,7 @@ Partial Public Class Hlavni
         End With
 
         Dim helpIni As New Help
-        helpIni.c()
+        helpIni.NastavTooltipy()
 
         Dim ic As String = New PJK.CisFirmyFunkce().dejIcFirmy(CBFirma.Text)
         ' Falls back to IcZak when the selected company gives no IC.

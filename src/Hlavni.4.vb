@@ -39,7 +39,7 @@ Partial Public Class Hlavni
         End If
     End Sub
 
-    Private Sub NUDCutRow_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub NUDCutRow_ValueChanged(sender As Object, e As EventArgs) Handles NUDCutRow.ValueChanged
         Nastav_orez()
     End Sub
 

@@ -249,7 +249,7 @@ Public Class ObsluhaZalozKarty
         Dim vysl As String = chyba
         With Hlavni
             ' Documents are saved only when no error text came back and this check passes.
-            If kontrNast.d(vysl, 1) And chyba = "" Then
+            If kontrNast.DejNastaveni(vysl, 1) And chyba = "" Then
                 ' Saving needs at least one identifying column: code, EAN or name.
                 If .NUDKodZas.Value > 0 Or .NUDEan.Value > 0 Or .NUDNazZas.Value > 0 Then
                     If .RBVydej.Checked Then

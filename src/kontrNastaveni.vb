@@ -7,7 +7,7 @@ Public Class KontrNastaveni
     ''' the template checks, value 2 skips the input-file checks, and any other value runs only the
     ''' connection and file checks.
     ''' </summary>
-    Function d(ByRef hlaska As String, odkud As Integer) As Boolean 'odkud: 1 = prevod, 2 = zmena sablony, 0 = protokol o ztratach; vraci true, pokud je vse promerene OK
+    Function DejNastaveni(ByRef hlaska As String, odkud As Integer) As Boolean 'odkud: 1 = prevod, 2 = zmena sablony, 0 = protokol o ztratach; vraci true, pokud je vse promerene OK
         With Hlavni
 
             If .PathPohoda = "" Then

@@ -1,0 +1,37 @@
+Namespace My.Resources
+
+    ''' <summary>
+    ''' The program's images from My Project\Resources.resx.
+    ''' </summary>
+    Friend Module Resources
+
+        Private resourceMan As Global.System.Resources.ResourceManager
+
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If resourceMan Is Nothing Then
+                    resourceMan = New Global.System.Resources.ResourceManager("ImportPolozkovychDokladu.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
+            End Get
+        End Property
+
+        Friend ReadOnly Property konec03() As Global.System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("konec03"), Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property kolo04() As Global.System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("kolo04"), Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property logo_draralio_30x60pix() As Global.System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("logo_draralio_30x60pix"), Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+    End Module
+End Namespace
