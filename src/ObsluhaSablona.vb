@@ -90,7 +90,7 @@ Public Class ObsluhaSablona
             .ChBCisDoklNeimport.Checked & ";" & _
             .NUDSkladCleneni.Value & ";" & _
             .ChBHeadCol.Checked & ";" & _
-            .NUDHeadRow.Value & ";" & _
+            .NUDHeadCol.Value & ";" & _
             .NUDIco.Value & ";" & _
             .ChBVynechRowBezKodu.Checked
         End With
@@ -161,9 +161,7 @@ Public Class ObsluhaSablona
                 If poc > 50 Then .ChBCisDoklNeimport.Checked = Boolean.Parse(pole(50)) Else .ChBCisDoklNeimport.Checked = False
                 If poc > 51 Then .NUDSkladCleneni.Value = (pole(51)) Else .NUDSkladCleneni.Value = 0
                 If poc > 52 Then .ChBHeadCol.Checked = (pole(52)) Else .ChBHeadCol.Checked = False
-                ' Field 53 also loads NUDHeadRow and runs after field 38. When present it replaces
-                ' the value from field 38. When absent it sets the box to 0.
-                If poc > 53 Then .NUDHeadRow.Value = (pole(53)) Else .NUDHeadRow.Value = 0
+                If poc > 53 Then .NUDHeadCol.Value = (pole(53)) Else .NUDHeadCol.Value = 0
                 If poc > 54 Then .NUDIco.Value = (pole(54)) Else .NUDIco.Value = 0
                 ' Same inner-If binding as fields 20 and 21: a short string leaves this box
                 ' unchanged.
@@ -274,7 +272,7 @@ Public Class ObsluhaSablona
             .ChBCisDoklNeimport.Checked = False
             .NUDSkladCleneni.Value = 0
             .ChBHeadCol.Checked = False
-            .NUDHeadRow.Value = 0
+            .NUDHeadCol.Value = 0
             .NUDHeadRow.Value = 0
             .NUDIco.Value = 0
         End With

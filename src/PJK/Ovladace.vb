@@ -78,6 +78,12 @@ Namespace PJControls
             Maximum = Integer.MaxValue
         End Sub
 
+        ' Mono takes a typed number only on Enter; leaving the box takes it too, as under Windows.
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            ValidateEditText()
+            MyBase.OnLeave(e)
+        End Sub
+
         Public Property MinValue As Integer
             Get
                 Return CInt(Minimum)
