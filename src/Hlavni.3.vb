@@ -31,7 +31,7 @@ Partial Public Class Hlavni
                     Me.Enabled = False
                     progress.ShowIn(ProgressBarStyle.Marquee, "Načítání dat", "Načítám data ze zadaného souboru.", "", "")
 
-                    LoadFile.NactiFile(1, TBVybSou.Text, TBList.Text, NUDOdRow.Value, TBOddel.Text, CBKodovani.Text, 0, "", ChBHeadCol.Checked, NUDHeadRow.Value, NUDHeadRow.Value, "", False)
+                    LoadFile.NactiFile(1, TBVybSou.Text, TBList.Text, NUDOdRow.Value, TBOddel.Text, CBKodovani.Text, 0, "", ChBHeadCol.Checked, NUDHeadRow.Value, NUDHeadCol.Value, "", False)
                 Else
                     MessageBox.Show("Není vybrán .xls nebo .xlsx soubor", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
@@ -45,7 +45,7 @@ Partial Public Class Hlavni
 
                     ' Only the alternative Excel reader gets the sheet order from NUDPorList; the
                     ' others pass 0.
-                    LoadFile.NactiFile(2, TBVybSou.Text, TBList.Text, NUDOdRow.Value, TBOddel.Text, CBKodovani.Text, NUDPorList.Value, "", ChBHeadCol.Checked, NUDHeadRow.Value, NUDHeadRow.Value, "", False)
+                    LoadFile.NactiFile(2, TBVybSou.Text, TBList.Text, NUDOdRow.Value, TBOddel.Text, CBKodovani.Text, NUDPorList.Value, "", ChBHeadCol.Checked, NUDHeadRow.Value, NUDHeadCol.Value, "", False)
                 Else
                     MessageBox.Show("Není vybrán .xls nebo .xlsx soubor", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
@@ -57,7 +57,7 @@ Partial Public Class Hlavni
                     Me.Enabled = False
                     progress.ShowIn(ProgressBarStyle.Marquee, "Načítání dat", "Načítám data ze zadaného souboru.", "", "")
 
-                    LoadFile.NactiFile(3, TBVybSou.Text, TBList.Text, NUDOdRow.Value, TBOddel.Text, CBKodovani.Text, 0, "", ChBHeadCol.Checked, NUDHeadRow.Value, NUDHeadRow.Value, "", False)
+                    LoadFile.NactiFile(3, TBVybSou.Text, TBList.Text, NUDOdRow.Value, TBOddel.Text, CBKodovani.Text, 0, "", ChBHeadCol.Checked, NUDHeadRow.Value, NUDHeadCol.Value, "", False)
                 Else
                     MessageBox.Show("Není vybrán .csv soubor", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
