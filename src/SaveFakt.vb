@@ -561,7 +561,7 @@ Public Class SaveFakt
                             If pozPoradKod > -1 Or pozEan > -1 Then
                                 writer.WriteStartElement("inv", "stockItem", Nothing)
 
-                                If CDbl(pozSklad) > -1 Then uctNarSkladStr = fileLoad.DejSklad(DTData.Rows(row)(pozSklad))
+                                If CDbl(pozSklad) > -1 Then uctNarSkladStr = fileLoad.DejSklad(DTData.Rows(row)(CInt(pozSklad)))
                                 If uctNarSkladStr <> "" Then
                                     writer.WriteStartElement("typ", "store", Nothing)
                                     writer.WriteStartElement("typ", "ids", Nothing)
@@ -752,11 +752,10 @@ Public Class SaveFakt
                 ' These calls come after End Using so the file is flushed and closed before it is
                 ' handed to the accounting system.
                 kontrXml.DejIni(typLoad, ICZak)
-                errString = kontrXml.VolejPohodu(typLoad, cesPohoda, saveNameFile, database, False)
+                errString = (errString & vbCrLf & kontrXml.VolejPohodu(typLoad, cesPohoda, saveNameFile, database, False)).Trim()
             Next
 
-            ' Each pass overwrites errString, so this check only sees the result of the last
-            ' document.
+            ' errString gathers the errors of every document.
             If errString <> "" Then
                 MessageBox.Show("Import neproběhl: " & vbCrLf & errString, "Chyba", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 e.Result = False

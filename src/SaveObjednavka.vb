@@ -817,7 +817,8 @@ Public Class SaveObjednavka
             pargs(61) = .ChBVynechRowBezKodu.Checked
         End With
 
-        BGW1.RunWorkerAsync(pargs)
+        ' A list, because DoWork reads the arguments as e.Argument.Item(n), which an array lacks.
+        BGW1.RunWorkerAsync(pargs.ToList())
 
     End Sub
 

@@ -317,7 +317,7 @@ Public Class SaveProdejka
 
 
                         'Forma úhrady
-                        If odRowCisFakZpuU > -1 And head1(f).Count > odRowCisFakZpuU Then
+                        If IcPlusHead AndAlso (odRowCisFakZpuU > -1 And head1(f).Count > odRowCisFakZpuU) Then
                             writer.WriteStartElement("pro", "paymentType", Nothing)
                             writer.WriteStartElement("typ", "ids", Nothing)
                             writer.WriteValue(head1(f)(odRowCisFakZpuU))

@@ -32,7 +32,9 @@ Namespace PJK
                 End Using
                 If Not IO.File.Exists(odpoved) Then Return "POHODA nevrátila odpověď: " & odpoved
                 Dim doc As New Xml.XmlDocument
-                doc.Load(odpoved)
+                Using vstup As IO.Stream = IO.File.OpenRead(odpoved)
+                    doc.Load(vstup)
+                End Using
                 Dim chyby As New List(Of String)
                 For Each prvek As Xml.XmlElement In doc.SelectNodes("//*[local-name()='responsePack' or local-name()='responsePackItem']")
                     If prvek.GetAttribute("state") <> "ok" Then

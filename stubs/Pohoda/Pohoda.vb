@@ -26,7 +26,11 @@ Module Pohoda
         For Each radek As String In IO.File.ReadAllLines(args(3), Text.Encoding.Default)
             If radek.Contains("=") Then ini(radek.Split("="c)(0).Trim().ToLower()) = radek.Substring(radek.IndexOf("="c) + 1).Trim()
         Next
-        Dim pack As XElement = XDocument.Load(ini("input_xml")).Root
+        ' Read through a stream: a path given as a URI would lose the backslashes of its file name.
+        Dim pack As XElement
+        Using vstup As IO.Stream = IO.File.OpenRead(ini("input_xml"))
+            pack = XDocument.Load(vstup).Root
+        End Using
         Dim soubor As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, ini("database") & ".txt")
         Dim chyba As String = ""
         If Not IO.File.Exists(soubor) Then
