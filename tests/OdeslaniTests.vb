@@ -3,7 +3,7 @@ Imports PJK
 
 Public Class OdeslaniTests
     Private ReadOnly Dnes As String = Date.Today.ToString("yyyy-MM-dd")
-    Private ReadOnly Polozky() As String = {"K001;;Šroub;2;1,50;21", "K002;;Matice;10;0,80;12", ";8590003;Podložka;5;0,10;21"}
+    Private ReadOnly Polozky() As String = {"K001;;Šroub;2;1,50;21;F1;HLAVNI/A1", "K002;;Matice;10;0,80;12;F1;HLAVNI/A1", ";8590003;Podložka;5;0,10;21;F1;HLAVNI/A1"}
 
     ''' <summary>A working folder whose POHODA folder holds the stand-in with the database DB.</summary>
     Private Function Priprav() As Okno
@@ -33,7 +33,7 @@ Public Class OdeslaniTests
         NaVlaknoOkna()
         druh.Checked = True
         h.GVData.Rows.Clear() : h.GVData.Columns.Clear()
-        For Each nazev As String In {"kod", "ean", "nazev", "mnozstvi", "cena", "dph"}
+        For Each nazev As String In {"kod", "ean", "nazev", "mnozstvi", "cena", "dph", "doklad", "sklad"}
             h.GVData.Columns.Add(nazev, nazev)
         Next
         For Each radek As String In radky
@@ -42,7 +42,8 @@ Public Class OdeslaniTests
         h.RBCsv.Checked = True : h.TBVybSou.Text = "doklad.csv" : h.BSaveDokl.Enabled = True
         h.NUDKodZas.Value = 1 : h.NUDEan.Value = 2 : h.NUDNazZas.Value = 3 : h.NUDMnozs.Value = 4 : h.NUDCenaZaMj.Value = 5 : h.NUDDph.Value = 6
         h.TBDph1.Text = "12" : h.TBDphHigh.Text = "21" : h.CBSklad.Text = "HLAVNI" : h.CBAdr.Text = "Alfa s.r.o."
-        If druh Is h.RBFakV Then h.ChBHead.Checked = True : h.NUDCisFak.Value = 2 : h.LHead.Text = "1 - Faktura"
+        ' An invoice as from Excel: one per document number, the store from its column.
+        If druh Is h.RBFakV Then h.RBXlsAlter.Checked = True : h.ChBHead.Checked = True : h.NUDCisFak.Value = 7 : h.NUDSkladCleneni.Value = 8 : h.CBSklad.Text = ""
         h.BSaveDokl.PerformClick()
         o.Cekej(Function() h.Enabled)
     End Sub
@@ -56,7 +57,7 @@ Public Class OdeslaniTests
         Dim o As Okno = Priprav()
         Dim hlavicky() As String = {"vydejka;;D;87654321;Výdejka - import dokladu", "prijemka;;D;87654321;Příjemka - import dokladu",
             "issuedOrder;;D;87654321;Objednávka vydaná - import dokladu", "receivedOrder;;D;87654321;Objednávka přijatá - import dokladu",
-            "inventoryLists;;D;;Inventurní seznam - import dokladu", "prodejka;;D;87654321;Prodejka - import dokladu", "issuedInvoice;;D;87654321;"}
+            "inventoryLists;;D;;Inventurní seznam - import dokladu", "prodejka;;D;87654321;Prodejka - import dokladu", "issuedInvoice;F1;D;87654321;"}
         Dim sCenou() As String = {"polozka;K001;;HLAVNI;Šroub;2;ks;;1.50;high", "polozka;K002;;HLAVNI;Matice;10;ks;;0.80;low", "polozka;;8590003;HLAVNI;Podložka;5;ks;;0.10;high"}
         Dim inventura() As String = {"polozka;K001;;HLAVNI;Šroub;2;ks;;;", "polozka;K002;;HLAVNI;Matice;10;ks;;;", "polozka;;8590003;HLAVNI;Podložka;5;ks;;;"}
         o.Spust(Sub(h)
@@ -75,14 +76,14 @@ Public Class OdeslaniTests
     Public Sub ChybaZOdpovediSeUkazeAOknoJdePouzivatDal()
         Dim o As Okno = Priprav()
         o.Spust(Sub(h)
-                    Odesli(o, h, h.RBVydej, "K009;;Neznámá;1;1;21")
+                    Odesli(o, h, h.RBFakV, "K009;;Neznámá;1;1;21;F1;HLAVNI", "K001;;Šroub;2;1,50;21;F2;HLAVNI")
                     h.PassUziv = "spatne"
                     Odesli(o, h, h.RBPrijem, Polozky)
                     Assert.True(h.Enabled)
                 End Sub)
-        Assert.Equal({"Import neproběhl: " & vbNewLine & "Zásoba s kódem ""K009"" nebyla nalezena.", "Odeslání dokladu neproběhlo správně",
+        Assert.Equal({"Import neproběhl: " & vbNewLine & "Zásoba s kódem ""K009"" nebyla nalezena.", "Odeslání dokladů neproběhlo správně",
                       "Import neproběhl: " & vbNewLine & "Přihlášení uživatele uzivatel se nezdařilo: chybné jméno nebo heslo.", "Odeslání dokladu neproběhlo správně"}, o.Zpravy)
-        Assert.Empty(Doklady(o))
+        Assert.Equal({"doklad;1;issuedInvoice;F2;" & Dnes & ";87654321;", "polozka;K001;;HLAVNI;Šroub;2;ks;;1.50;high"}, Doklady(o))
     End Sub
 
     <Fact>
