@@ -126,7 +126,7 @@ Public Class KontrNastaveni
     ''' </summary>
     Private Function NoIcoHead() As Boolean
         With Hlavni
-            If .ChBHead.Checked And .NUDIco.Value > 0 AndAlso (New LoadFile).GetHead(.LHead.Text)(CInt(.NUDIco.Value - 1)).Equals(String.Empty) = False Then 'když je načtena hlavička
+            If .ChBHead.Checked And .NUDIco.Value > 0 AndAlso (New LoadFile).GetHead(.LHead.Text).Count >= .NUDIco.Value AndAlso (New LoadFile).GetHead(.LHead.Text)(CInt(.NUDIco.Value - 1)).Equals(String.Empty) = False Then 'když je načtena hlavička
                 Return False
             End If
 

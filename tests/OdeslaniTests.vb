@@ -3,7 +3,7 @@ Imports PJK
 
 Public Class OdeslaniTests
     Private ReadOnly Dnes As String = Date.Today.ToString("yyyy-MM-dd")
-    Private ReadOnly Polozky() As String = {"K001;;Šroub;2;1,50;21;F1;HLAVNI/A1", "K002;;Matice;10;0,80;12;F1;HLAVNI/A1", ";8590003;Podložka;5;0,10;21;F1;HLAVNI/A1"}
+    Private ReadOnly Polozky() As String = {"K001;;Šroub;2;1,50;21;F1;HLAVNI/A1;87654321", "K002;;Matice;10;0,80;12;F1;HLAVNI/A1;87654321", ";8590003;Podložka;5;0,10;21;F1;HLAVNI/A1;87654321"}
 
     ''' <summary>A working folder whose POHODA folder holds the stand-in with the database DB.</summary>
     Private Function Priprav() As Okno
@@ -33,7 +33,7 @@ Public Class OdeslaniTests
         NaVlaknoOkna()
         druh.Checked = True
         h.GVData.Rows.Clear() : h.GVData.Columns.Clear()
-        For Each nazev As String In {"kod", "ean", "nazev", "mnozstvi", "cena", "dph", "doklad", "sklad"}
+        For Each nazev As String In {"kod", "ean", "nazev", "mnozstvi", "cena", "dph", "doklad", "sklad", "ico"}
             h.GVData.Columns.Add(nazev, nazev)
         Next
         For Each radek As String In radky
@@ -42,8 +42,8 @@ Public Class OdeslaniTests
         h.RBCsv.Checked = True : h.TBVybSou.Text = "doklad.csv" : h.BSaveDokl.Enabled = True
         h.NUDKodZas.Value = 1 : h.NUDEan.Value = 2 : h.NUDNazZas.Value = 3 : h.NUDMnozs.Value = 4 : h.NUDCenaZaMj.Value = 5 : h.NUDDph.Value = 6
         h.TBDph1.Text = "12" : h.TBDphHigh.Text = "21" : h.CBSklad.Text = "HLAVNI" : h.CBAdr.Text = "Alfa s.r.o."
-        ' An invoice as from Excel: one per document number, the store from its column.
-        If druh Is h.RBFakV Then h.RBXlsAlter.Checked = True : h.ChBHead.Checked = True : h.NUDCisFak.Value = 7 : h.NUDSkladCleneni.Value = 8 : h.CBSklad.Text = ""
+        ' An invoice and an issued order as from Excel: one per document number, the store and partner from columns.
+        If druh Is h.RBFakV OrElse druh Is h.RBObjVyd Then h.RBXlsAlter.Checked = True : h.ChBHead.Checked = True : h.NUDCisFak.Value = 7 : h.NUDSkladCleneni.Value = 8 : h.NUDIco.Value = 9 : h.CBSklad.Text = ""
         h.BSaveDokl.PerformClick()
         o.Cekej(Function() h.Enabled)
     End Sub
@@ -76,7 +76,7 @@ Public Class OdeslaniTests
     Public Sub ChybaZOdpovediSeUkazeAOknoJdePouzivatDal()
         Dim o As Okno = Priprav()
         o.Spust(Sub(h)
-                    Odesli(o, h, h.RBFakV, "K009;;Neznámá;1;1;21;F1;HLAVNI", "K001;;Šroub;2;1,50;21;F2;HLAVNI")
+                    Odesli(o, h, h.RBFakV, "K009;;Neznámá;1;1;21;F1;HLAVNI;87654321", "K001;;Šroub;2;1,50;21;F2;HLAVNI;87654321")
                     h.PassUziv = "spatne"
                     Odesli(o, h, h.RBPrijem, Polozky)
                     Assert.True(h.Enabled)
