@@ -79,7 +79,7 @@ Public Class ObsluhaZalozKarty
     End Sub
 
     Public Sub ZalozKarty()
-        ' The form stays disabled until EndZalozKarty, which re-enables it only on the error path.
+        ' The form stays disabled until EndZalozKarty re-enables it, or the Save class it starts.
         Hlavni.Enabled = False
         Dim LFile As New PJK.LoadFile()
         With Hlavni
@@ -278,6 +278,7 @@ Public Class ObsluhaZalozKarty
                     End If
                 Else
                     MessageBox.Show("Musí být vybrán alespoň jeden sloupec definující - ""Kód"",""EAN"" nebo ""Název""", "Chyba", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Hlavni.Enabled = True
                 End If
             Else
                 If vysl = "" And Not chyba = "" Then
