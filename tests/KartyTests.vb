@@ -4,7 +4,7 @@ Public Class KartyTests
 
     ''' <summary>A unit with the card K1, the store HLAVNI, the price group PRODEJ and its lists cached.</summary>
     Private Function Priprav(o As Okno) As String
-        Dim pohoda As String = ZalozPohodu(o)
+        Dim pohoda As String = o.ZalozPohodu()
         o.Zapis("pohoda/Jednotka.txt", "ico;12345678", "uzivatel;uzivatel;heslo", "adresa;1;Dodavatel s.r.o.;;Praha;Dlouhá 1;11000;11111111",
                 "sklad;1;HLAVNI", "cenova;PRODEJ", "zasoba;1;K1;;Známá;HLAVNI;PRODEJ;10;high;20;high;")
         o.ZapisNastaveni(pohoda, "12345678", "Jednotka")
@@ -33,7 +33,6 @@ Public Class KartyTests
     End Sub
 
     Private Sub Odesli(o As Okno, h As Hlavni)
-        KontextVlakna()
         h.BSaveDokl.PerformClick()
         o.Cekej(Function() h.Enabled AndAlso o.Zpravy.Count > 0)
     End Sub

@@ -8,9 +8,7 @@ Public Class OdeslaniTests
     ''' <summary>A working folder whose POHODA folder holds the stand-in with the database DB.</summary>
     Private Function Priprav() As Okno
         Dim o As New Okno()
-        Dim pohoda As String = Path.Combine(o.Slozka, "pohoda")
-        Directory.CreateDirectory(pohoda)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Pohoda.exe"), Path.Combine(pohoda, "Pohoda.exe"))
+        Dim pohoda As String = o.ZalozPohodu()
         o.Zapis("pohoda/DB.txt", "ico;12345678", "uzivatel;uzivatel;heslo", "adresa;1;Alfa s.r.o.;Jan Novák;Praha;Dlouhá 1;11000;87654321",
                 "sklad;1;HLAVNI", "zasoba;1;K001;;Šroub", "zasoba;2;K002;;Matice", "zasoba;3;;8590003;Podložka")
         o.ZapisNastaveni(pohoda, "12345678", "DB")
@@ -18,19 +16,8 @@ Public Class OdeslaniTests
         Return o
     End Function
 
-    ''' <summary>
-    ''' Mono posts every WindowsFormsSynchronizationContext callback (so RunWorkerCompleted) to one
-    ''' control made on the first thread that used the class; this moves it to this window's thread.
-    ''' </summary>
-    Private Shared Sub NaVlaknoOkna()
-        Dim c As New Control()
-        c.CreateControl()
-        GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, c)
-    End Sub
-
     ''' <summary>Picks the kind, fills the grid as the loader does (unbound, string cells), maps it and sends.</summary>
     Private Sub Odesli(o As Okno, h As Hlavni, druh As RadioButton, ParamArray radky() As String)
-        NaVlaknoOkna()
         druh.Checked = True
         h.GVData.Rows.Clear() : h.GVData.Columns.Clear()
         For Each nazev As String In {"kod", "ean", "nazev", "mnozstvi", "cena", "dph", "doklad", "sklad", "ico"}

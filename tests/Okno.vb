@@ -26,6 +26,14 @@ Friend Class Okno
         Zapis("nastav.ini", ic, "", "heslo", "True", "", "False", "True", "True", "", "", "True")
     End Sub
 
+    ''' <summary>The POHODA stand-in in the folder pohoda of the working folder; gives the folder.</summary>
+    Public Function ZalozPohodu() As String
+        Dim pohoda As String = Path.Combine(Slozka, "pohoda")
+        Directory.CreateDirectory(pohoda)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Pohoda.exe"), Path.Combine(pohoda, "Pohoda.exe"))
+        Return pohoda
+    End Function
+
     Public Sub Spust(akce As Action(Of Hlavni))
         Dim chyba As Exception = Nothing
         Dim vlakno As New Thread(
@@ -36,6 +44,11 @@ Friend Class Okno
                 AddHandler casovac.Tick, AddressOf ZavriZpravy
                 Try
                     SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                    ' Mono posts every BackgroundWorker result through one control made on the first UI
+                    ' thread of the process; this thread gets its own, so that the results reach it.
+                    Dim ovladac As New Control()
+                    ovladac.CreateControl()
+                    GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, ovladac)
                     casovac.Start()
                     Dim okno As Hlavni = Global.ImportPolozkovychDokladu.My.MyProject.Forms.Hlavni
                     okno.Show()

@@ -1,25 +1,8 @@
 Imports ImportPolozkovychDokladu
 Imports PJK
 
-''' <summary>The POHODA stand-in in the test's working folder: its Pohoda.exe and data files.</summary>
+''' <summary>The records of one kind in the POHODA stand-in's data file.</summary>
 Friend Module PohodaTest
-    Public Function ZalozPohodu(o As Okno) As String
-        Dim slozka As String = Path.Combine(o.Slozka, "pohoda")
-        Directory.CreateDirectory(slozka)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Pohoda.exe"), Path.Combine(slozka, "Pohoda.exe"))
-        Return slozka
-    End Function
-
-    ''' <summary>
-    ''' Mono posts the results of every BackgroundWorker through one control made on the first UI
-    ''' thread of the process; a later test's thread gets its own, so that the results reach it.
-    ''' </summary>
-    Public Sub KontextVlakna()
-        Dim ovladac As New Control()
-        ovladac.CreateControl()
-        GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, ovladac)
-    End Sub
-
     Public Function Zaznamy(slozka As String, database As String, druh As String) As String()()
         Return File.ReadAllLines(Path.Combine(slozka, database & ".txt")).Select(Function(r) r.Split(";"c)).Where(Function(r) r(0) = druh).ToArray()
     End Function
@@ -30,7 +13,7 @@ Public Class SeznamyTests
     <Fact>
     Public Sub AktualizaceNacteSeznamyFirmyDoCache()
         Dim o As New Okno()
-        Dim pohoda As String = ZalozPohodu(o)
+        Dim pohoda As String = o.ZalozPohodu()
         o.Zapis("pohoda/Druha.txt", "ico;87654321", "uzivatel;uzivatel;heslo",
                 "adresa;7;Dodavatel s.r.o.;Jan Novák;Praha;Dlouhá 1;11000;11111111", "adresa;9;;Petr Malý;Brno;Krátká 2;60200;22222222",
                 "sklad;1;HLAVNI", "sklad;2;ZBOZI", "cleneni;1;REGAL;Regál A",
