@@ -45,6 +45,31 @@ Public Class LoadFileTests
     End Function
 
     <Fact>
+    Public Sub VybratSouborNabidneFiltrDruhuAPovoliNacteni()
+        Dim o As Okno = Okno()
+        o.Zapis("polozky.xml", "<doklad/>")
+        o.Spust(Sub(h)
+                    ' The file dialog's own name box and button take the file, as a user would.
+                    Dim dialog As Type = GetType(FileDialog), priv = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                    Dim casovac As New Windows.Forms.Timer With {.Interval = 100}
+                    AddHandler casovac.Tick, Sub()
+                                                 Dim jmeno = CType(dialog.GetField("fileNameComboBox", priv).GetValue(h.OFD1), ComboBox)
+                                                 If jmeno.FindForm() Is Nothing OrElse Not jmeno.FindForm().Visible Then Exit Sub
+                                                 casovac.Stop()
+                                                 jmeno.Text = Path.Combine(o.Slozka, "polozky.xml")
+                                                 CType(dialog.GetField("openSaveButton", priv).GetValue(h.OFD1), Button).PerformClick()
+                                             End Sub
+                    h.RBXml.Checked = True
+                    casovac.Start()
+                    h.BVybSou.PerformClick()
+                    Assert.Equal("XML File|*.xml", h.OFD1.Filter)
+                    Assert.Equal(Path.Combine(o.Slozka, "polozky.xml"), h.TBVybSou.Text)
+                    Assert.Equal("polozky.xml", h.LVybSou.Text)
+                    Assert.True(h.BLoadFile.Enabled)
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MsOfficeCteListPodleJmenaSHlavickouVRadku()
         Dim o As Okno = Okno()
         ZapisXlsx(Path.Combine(o.Slozka, "dodavka.xlsx"), ("Prvni", {"Jiny;list"}),

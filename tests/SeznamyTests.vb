@@ -45,6 +45,54 @@ Public Class SeznamyTests
                 End Sub)
     End Sub
 
+    Private Shared Function OtevreneOkno(titulek As String) As Form
+        Return Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Text = titulek AndAlso f.Visible)
+    End Function
+
+    <Fact>
+    Public Sub DetailVlozVybranyZaznamDoPole()
+        Dim o As New Okno()
+        o.ZapisNastaveni("", "12345678", "")
+        o.Zapis("data/sklady_12345678.txt", "1" & vbTab & "HLAVNI", "2" & vbTab & "ZBOZI")
+        o.Zapis("data/zakazky_12345678.txt", "1" & vbTab & "Z001" & vbTab & "První")
+        o.Spust(Sub(h)
+                    h.BSklad.PerformClick()
+                    Assert.False(h.Enabled)
+                    Dim detail As Form = OtevreneOkno("Sklady")
+                    Dim grid As DataGridView = detail.Controls.OfType(Of DataGridView)().Single()
+                    grid.CurrentCell = grid(0, 1)
+                    detail.Controls.OfType(Of Button)().Single().PerformClick()
+                    Assert.Equal("ZBOZI", h.CBSklad.Text)
+                    Assert.True(h.Enabled)
+                    ' Closed without a pick: the box keeps its text, the window is usable again.
+                    h.CBZak.Text = "puvodni"
+                    h.BZak.PerformClick()
+                    OtevreneOkno("Zakázky").Close()
+                    Assert.Equal("puvodni", h.CBZak.Text)
+                    Assert.True(h.Enabled)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ViceFiremUlozSeznamFirem()
+        Dim o As New Okno()
+        o.ZapisNastaveni("", "12345678", "")
+        o.Spust(Sub(h)
+                    Dim casovac As New Windows.Forms.Timer With {.Interval = 100}
+                    AddHandler casovac.Tick, Sub()
+                                                 Dim editor As Form = OtevreneOkno("Firmy")
+                                                 If editor Is Nothing Then Exit Sub
+                                                 casovac.Stop()
+                                                 editor.Controls.OfType(Of DataGridView)().Single().Rows.Add("11111111", "Třetí s.r.o.", "Treti")
+                                                 editor.Controls.OfType(Of Button)().Single().PerformClick()
+                                             End Sub
+                    casovac.Start()
+                    h.BFirmy.PerformClick()
+                    Assert.Equal({"Třetí s.r.o."}, h.CBFirma.Items.Cast(Of String)())
+                    Assert.Equal("11111111;Treti", New CisFirmyFunkce().dejFirmu("Třetí s.r.o."))
+                End Sub)
+    End Sub
+
     <Fact>
     Public Sub DejFirmuADejIcFirmyZeSouboruFirem()
         Dim o As New Okno()
