@@ -387,7 +387,7 @@ Public Class SaveFakt
                     End If
 
                     writer.WriteStartElement("inv", "intNote", Nothing)
-                    writer.WriteValue("dordaLia import ze souboru")
+                    writer.WriteValue(If(uctParPartner <> "", uctParPartner, "dordaLia import ze souboru"))
                     writer.WriteEndElement()
 
                     If paramSklad Then

@@ -56,6 +56,11 @@ Public Class OdeslaniTests
                         Assert.Equal(ocekavano, ulozeno.Skip(ulozeno.Length - 4))
                         Assert.Equal(If(i = 6, "Odeslání dokladů dokončeno.", "Odeslání dokladu dokončeno."), o.Zpravy.Last())
                     Next
+                    ' The invoice's internal note: the fixed text without one, else the one typed.
+                    Assert.Contains("<inv:intNote>dordaLia import ze souboru</inv:intNote>", File.ReadAllText(o.Slozka & "\xml\fakV.xml"))
+                    h.TBIntPoznamka.Text = "Poznámka uživatele"
+                    Odesli(o, h, h.RBFakV, Polozky)
+                    Assert.Contains("<inv:intNote>Poznámka uživatele</inv:intNote>", File.ReadAllText(o.Slozka & "\xml\fakV.xml"))
                 End Sub)
     End Sub
 
