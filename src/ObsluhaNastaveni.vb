@@ -104,10 +104,11 @@ Public Class ObsluhaNastaveni
                             (.RBPenaleV.Checked = False) And (.RBVruboP.Checked = False) And (.RBZalFP.Checked = False) And (.RBZavazekP.Checked = False) And
                             (.RBProformaFP.Checked = False) And (.RBOprDoklP.Checked = False) And (.RBProdejka.Checked = False) Then .RBVydej.Checked = True
 
-                        ' The template name is set again once the type buttons are final. Any
-                        ' change made to the template box while setting them is overwritten with
-                        ' the saved name.
+                        ' The template name and the start row are set again once the type buttons
+                        ' are final. Any change made to them while setting the buttons is
+                        ' overwritten with the saved values.
                         If count > 9 Then .CBSablona.Text = CStr(ost(9))
+                        If count > 6 Then .NUDOdRow.Value = ost(6)
                     End If
                 End Using
 

@@ -18,6 +18,7 @@ Public Class StartTests
                     Assert.True(h.RBPrijem.Checked)
                     Assert.Equal(",", h.TBOddel.Text)
                     Assert.Equal("List1", h.TBList.Text)
+                    Assert.Equal(3D, h.NUDOdRow.Value)
                     Assert.Equal("windows-1250", h.CBKodovani.Text)
                     Assert.True(Directory.Exists("xml") AndAlso Directory.Exists("data"))
                     h.TBList.Text = "Druhy"
