@@ -191,10 +191,10 @@ Partial Public Class Hlavni
         TBItemElement.Enabled = RBXml.Checked
         LItemXml.Visible = RBXml.Checked
         NUDHeadRow.Enabled = Not RBXml.Checked
-        NUDHeadRow.Enabled = Not RBXml.Checked
+        NUDHeadCol.Enabled = Not RBXml.Checked
         ChBHeadCol.Enabled = Not RBXml.Checked
         If Not RBXml.Checked Then
-            NUDHeadRow.Enabled = ChBHeadCol.Checked
+            NUDHeadCol.Enabled = ChBHeadCol.Checked
             NUDHeadRow.Enabled = Not ChBHeadCol.Checked
         End If
     End Sub
@@ -212,7 +212,7 @@ Partial Public Class Hlavni
         If Not IsNothing(txt) Then i = txt.ToString.Length * 7
         If i < 50 Then i = 70
         If i < j Then i = j
-        If i > 300 Then i = 200
+        If i > 300 Then i = 300
         Return i
     End Function
 

@@ -88,7 +88,7 @@ Partial Public Class Hlavni
     End Sub
 
     Private Sub ChBHeadCol_CheckedChanged(sender As Object, e As EventArgs) Handles ChBHeadCol.CheckedChanged
-        NUDHeadRow.Enabled = ChBHeadCol.Checked
+        NUDHeadCol.Enabled = ChBHeadCol.Checked
         NUDHeadRow.Enabled = Not ChBHeadCol.Checked
     End Sub
 

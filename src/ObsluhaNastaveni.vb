@@ -1,6 +1,7 @@
 Imports ZALNOVIA
 
 Public Class ObsluhaNastaveni
+    Private strWork As New PJK.StringWork
 
     ''' <summary>
     ''' Settings are read by position, so the indexes must match the stored order. Any failure, such
@@ -61,6 +62,7 @@ Public Class ObsluhaNastaveni
                     Dim radek = MyFile.ReadLine
                     If radek <> "" Then
                         Dim ost As Object = radek.Split(CChar(";"))
+                        For i As Integer = 0 To ost.Length - 1 : ost(i) = strWork.SeStredniky(ost(i)) : Next
                         Dim count = radek.Split(CChar(";")).Count
                         ' Each field is applied only if the line is long enough. Controls past the
                         ' line's end keep their current state.
@@ -125,18 +127,18 @@ Public Class ObsluhaNastaveni
 
     ''' <summary>
     ''' Overwrites nastav.csv with one line whose field order must match the indexes in
-    ''' LoadNastOstatni. Fields are unquoted, so a semicolon inside a path or sheet name would shift
-    ''' every later field on load.
+    ''' LoadNastOstatni. The texts' own semicolons are kept by BezStredniku, so they shift no field
+    ''' on load.
     ''' </summary>
     Public Sub SaveNastOstatni()
         Using MyFile As New IO.StreamWriter("nastav.csv")
             Dim radek As String = ""
             With Hlavni
 
-                ' Asc stores the separator as its code, so ";" becomes 59. Asc needs a non-empty
-                ' separator box.
-                radek = .TBVybSou.Text & ";" & .LVybSou.Text & ";" &
-                CStr(.RBXls.Checked) & ";" & CStr(.RBXlsAlter.Checked) & ";" & CStr(.RBCsv.Checked) & ";" & .TBList.Text & ";" & .NUDOdRow.Value & ";" & Asc(Hlavni.TBOddel.Text) & ";" & .CBKodovani.Text & ";" & .CBSablona.Text & ";" &
+                ' Asc stores the separator as its code, so ";" becomes 59. An empty separator box
+                ' is stored as ";", the default that Hlavni_Load sets.
+                radek = strWork.BezStredniku(.TBVybSou.Text) & ";" & strWork.BezStredniku(.LVybSou.Text) & ";" &
+                CStr(.RBXls.Checked) & ";" & CStr(.RBXlsAlter.Checked) & ";" & CStr(.RBCsv.Checked) & ";" & strWork.BezStredniku(.TBList.Text) & ";" & .NUDOdRow.Value & ";" & Asc(Hlavni.TBOddel.Text & ";") & ";" & strWork.BezStredniku(.CBKodovani.Text) & ";" & strWork.BezStredniku(.CBSablona.Text) & ";" &
                 CStr(.RBVydej.Checked) & ";" & CStr(.RBPrijem.Checked) & ";" & CStr(.RBObjVyd.Checked) & ";" & CStr(.RBObjPri.Checked) & ";" & CStr(.RBInventura.Checked) & ";" & .NUDPorList.Value & ";" & CStr(.RBXml.Checked) & ";" &
                 CStr(.RBFakP.Checked) & ";" & CStr(.RBFakV.Checked) & ";" & CStr(.RBVruboV.Checked) & ";" & CStr(.RBZalFV.Checked) & ";" & CStr(.RBOstPohlV.Checked) & ";" & CStr(.RBProformaFV.Checked) & ";" & CStr(.RBOprDoklV.Checked) & ";" & CStr(.RBPenaleV.Checked) & ";" & CStr(.RBVruboP.Checked) & ";" & CStr(.RBZalFP.Checked) & ";" & CStr(.RBZavazekP.Checked) & ";" & CStr(.RBProformaFP.Checked) & ";" & CStr(.RBOprDoklP.Checked) & ";" & CStr(.RBProdejka.Checked)
             End With

@@ -1,5 +1,6 @@
 Public Class ObsluhaSablona
     Private sablNast As New PJK.SablNast
+    Private strWork As New PJK.StringWork
 
     ''' <summary>
     ''' Maps the checked document-type radio button to the type code stored as field 0 of a
@@ -33,12 +34,12 @@ Public Class ObsluhaSablona
     ''' Builds the saved template as one semicolon-separated line. RozdelRetezSablona reads it back
     ''' by position, so the field order here must not change. New fields go at the end only. Field 0
     ''' is the type and field 1 is the template name, 56 fields in all (indexes 0–55). Check boxes
-    ''' are written as True or False text.
+    ''' are written as True or False text, and texts through BezStredniku.
     ''' </summary>
     Public Function DejRetezSablona(ByVal typ As String) As String
         With Hlavni
             Return typ & ";" & _
-            .CBSablona.Text & ";" & _
+            strWork.BezStredniku(.CBSablona.Text) & ";" & _
             .NUDKodZas.Value & ";" & _
             .NUDEan.Value & ";" & _
             .NUDNazZas.Value & ";" & _
@@ -52,31 +53,31 @@ Public Class ObsluhaSablona
             .NUDCutRow.Value & ";" & _
             .NUDOdRow.Value & ";" & _
             .NUDDokl.Value & ";" & _
-            .TBDokl.Text & ";" & _
-            .CBSklad.Text & ";" & _
-            .CBAdr.Text & ";" & _
-            .CBZak.Text & ";" & _
-            .CBStred.Text & ";" & _
+            strWork.BezStredniku(.TBDokl.Text) & ";" & _
+            strWork.BezStredniku(.CBSklad.Text) & ";" & _
+            strWork.BezStredniku(.CBAdr.Text) & ";" & _
+            strWork.BezStredniku(.CBZak.Text) & ";" & _
+            strWork.BezStredniku(.CBStred.Text) & ";" & _
             .ChBVynechRowBezMn.Checked & ";" & _
             .ChBZalozKarty.Checked & ";" & _
-            .TBCenSkp.Text & ";" & _
+            strWork.BezStredniku(.TBCenSkp.Text) & ";" & _
             .NUDDph.Value & ";" & _
-            .TBDph0.Text & ";" & _
-            .TBDph1.Text & ";" & _
-            .TBDph2.Text & ";" & _
-            .TBDphHigh.Text & ";" & _
+            strWork.BezStredniku(.TBDph0.Text) & ";" & _
+            strWork.BezStredniku(.TBDph1.Text) & ";" & _
+            strWork.BezStredniku(.TBDph2.Text) & ";" & _
+            strWork.BezStredniku(.TBDphHigh.Text) & ";" & _
             .NUDCelkem2SnizProdej.Value & ";" & _
             .NUDCenaZaMjProdej.Value & ";" & _
             .NUDCelkem0DPHProdej.Value & ";" & _
             .NUDCelkem1SnizProdej.Value & ";" & _
             .NUDCelkemPlneDPHProdej.Value & ";" & _
-            .CBFirma.Text & ";" & _
-            .CBZpusZaokr.Text & ";" & _
+            strWork.BezStredniku(.CBFirma.Text) & ";" & _
+            strWork.BezStredniku(.CBZpusZaokr.Text) & ";" & _
             .NUDXmlCisDokl.Value & ";" & _
             .ChBAtributy.Checked & ";" & _
             .ChBHead.Checked & ";" & _
             .NUDHeadRow.Value & ";" & _
-            .TBItemElement.Text & ";" & _
+            strWork.BezStredniku(.TBItemElement.Text) & ";" & _
             .NUDCisFak.Value & ";" & _
             .NUDVarSym.Value & ";" & _
             .NUDDatVys.Value & ";" & _
@@ -86,7 +87,7 @@ Public Class ObsluhaSablona
             .NUDZpuUhr.Value & ";" & _
             .NUDStr.Value & ";" & _
             .NUDZak.Value & ";" & _
-            .TBDatum.Text & ";" & _
+            strWork.BezStredniku(.TBDatum.Text) & ";" & _
             .ChBCisDoklNeimport.Checked & ";" & _
             .NUDSkladCleneni.Value & ";" & _
             .ChBHeadCol.Checked & ";" & _
@@ -99,9 +100,9 @@ Public Class ObsluhaSablona
     Public Sub RozdelRetezSablona(ByVal txt As String)
         With Hlavni
             If txt <> "" Then
-                ' The split uses the same separator, so a semicolon inside any text field moves
-                ' every later value one index further.
+                ' The texts' own semicolons were kept by BezStredniku, so they split no field.
                 Dim pole As Object = Split(txt, ";")
+                For i As Integer = 0 To pole.length - 1 : pole(i) = strWork.SeStredniky(pole(i)) : Next
                 ' Each poc > n test allows shorter strings with fewer fields. A missing field gets
                 ' the same default that ClearSabl sets. Fields 0 and 1 are not read here.
                 Dim poc As Integer = pole.length
@@ -124,10 +125,9 @@ Public Class ObsluhaSablona
                 If poc > 17 Then .CBAdr.Text = pole(17) Else .CBAdr.Text = ""
                 If poc > 18 Then .CBZak.Text = pole(18) Else .CBZak.Text = ""
                 If poc > 19 Then .CBStred.Text = pole(19) Else .CBStred.Text = ""
-                ' The Else belongs to the inner If. An empty field clears the box, but a string
-                ' too short to hold this field leaves the box unchanged.
-                If poc > 20 Then If pole(20) <> "" Then .ChBVynechRowBezMn.Checked = pole(20) Else .ChBVynechRowBezMn.Checked = False
-                If poc > 21 Then If pole(21) <> "" Then .ChBZalozKarty.Checked = pole(21) Else .ChBZalozKarty.Checked = False
+                ' An empty field, or a string too short to hold this field, clears the box.
+                If poc > 20 AndAlso pole(20) <> "" Then .ChBVynechRowBezMn.Checked = pole(20) Else .ChBVynechRowBezMn.Checked = False
+                If poc > 21 AndAlso pole(21) <> "" Then .ChBZalozKarty.Checked = pole(21) Else .ChBZalozKarty.Checked = False
                 If poc > 22 Then .TBCenSkp.Text = pole(22) Else .TBCenSkp.Text = ""
                 ' From here on, values are assigned without DejNum and rely on implicit conversion
                 ' from the text.
@@ -163,9 +163,8 @@ Public Class ObsluhaSablona
                 If poc > 52 Then .ChBHeadCol.Checked = (pole(52)) Else .ChBHeadCol.Checked = False
                 If poc > 53 Then .NUDHeadCol.Value = (pole(53)) Else .NUDHeadCol.Value = 0
                 If poc > 54 Then .NUDIco.Value = (pole(54)) Else .NUDIco.Value = 0
-                ' Same inner-If binding as fields 20 and 21: a short string leaves this box
-                ' unchanged.
-                If poc > 55 Then If pole(55) <> "" Then .ChBVynechRowBezKodu.Checked = pole(55) Else .ChBVynechRowBezKodu.Checked = False
+                ' As fields 20 and 21: an empty field or a short string clears the box.
+                If poc > 55 AndAlso pole(55) <> "" Then .ChBVynechRowBezKodu.Checked = pole(55) Else .ChBVynechRowBezKodu.Checked = False
                 ' Fields 16–19 are assigned a second time, after every other field, so these texts
                 ' are the last ones written.
                 If poc > 16 Then .CBSklad.Text = pole(16) Else .CBSklad.Text = ""
@@ -195,10 +194,10 @@ Public Class ObsluhaSablona
                     .TBDphHigh.Enabled = True
                 End If
                 .GBHeadItem.Visible = .ChBHead.Checked
-                ' The second assignment decides. For non-XML sources, the header row box is
-                ' enabled only while ChBHeadCol is unchecked.
+                ' For non-XML sources, the header column box is enabled only while ChBHeadCol is
+                ' checked, the header row box only while it is unchecked.
                 If .RBXml.Checked = False Then
-                    .NUDHeadRow.Enabled = .ChBHeadCol.Checked
+                    .NUDHeadCol.Enabled = .ChBHeadCol.Checked
                     .NUDHeadRow.Enabled = Not .ChBHeadCol.Checked
                 End If
             Else

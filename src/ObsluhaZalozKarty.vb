@@ -119,7 +119,7 @@ Public Class ObsluhaZalozKarty
                     index = .NUDNazZas.Value - 1
                     vt.Name = p2d(index, i)
                 End If
-                If .NUDDph.Value > 0 Then
+                If .NUDDph.Value > 0 AndAlso p2d(.NUDDph.Value - 1, i) <> "" Then
                     index = .NUDDph.Value - 1
                     ' If several VAT text boxes hold the same text, the last matching check wins.
                     ' A value that matches none leaves both rates unset.
@@ -142,11 +142,11 @@ Public Class ObsluhaZalozKarty
                 End If
                 If .NUDCenaZaMj.Value > 0 Then
                     index = .NUDCenaZaMj.Value - 1
-                    vt.CenaZaMjNakup = p2d(index, i)
+                    If p2d(index, i) <> "" Then vt.CenaZaMjNakup = p2d(index, i)
                 End If
                 If .NUDCenaZaMjProdej.Value > 0 Then
                     index = .NUDCenaZaMjProdej.Value - 1
-                    vt.CenaZaMjProdej = .GVData.item(index, i).Value
+                    If p2d(index, i) <> "" Then vt.CenaZaMjProdej = p2d(index, i)
                 End If
 
                 'ceny nakup
@@ -154,11 +154,11 @@ Public Class ObsluhaZalozKarty
                 mnozstvi = 0
                 If .NUDMnozs.Value > 0 Then
                     index = .NUDMnozs.Value - 1
-                    mnozstvi = Cis.DejCisloVypocet(.GVData.item(index, i).Value)
+                    mnozstvi = Cis.DejCisloVypocet(p2d(index, i))
                 End If
-                ' Totals are used only when no unit-price column gave a value. They are tried in
-                ' the order none, low, third, high, and the first nonzero total wins. It also
-                ' replaces the VAT rate taken from the VAT column.
+                ' Totals are used only when no unit-price column gave a value (an empty cell gives
+                ' none). They are tried in the order none, low, third, high, and the first nonzero
+                ' total wins. It also replaces the VAT rate taken from the VAT column.
                 If IsNothing(vt.CenaZaMjNakup) Then
                     If .NUDCelkem0DPH.Value > 0 Then
                         DejCenuADph(.NUDCelkem0DPH.Value - 1, i, mnozstvi, vt, "none", True, p2d)
@@ -215,9 +215,10 @@ Public Class ObsluhaZalozKarty
             Next
             'zakladani karet
             Dim adresa As String = ""
-            ' FindString matches by prefix and returns -1 when nothing matches. The import then
-            ' continues with an empty address after the message.
-            Dim indexAdr = .CBAdr.FindString(.CBAdr.Text)
+            ' The item of the same text, else the first that starts with it, else -1. The import
+            ' then continues with an empty address after the message.
+            Dim indexAdr = .CBAdr.FindStringExact(.CBAdr.Text)
+            If indexAdr = -1 Then indexAdr = .CBAdr.FindString(.CBAdr.Text)
             If Not .CBAdr.Text = "" And indexAdr > -1 Then
                 adresa = .P2dAdresa(0, indexAdr)
             End If

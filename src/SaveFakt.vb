@@ -710,7 +710,7 @@ Public Class SaveFakt
                             ' Only when no total column is filled does the rate come from column
                             ' filReg, compared with the four texts from the form. If several texts
                             ' match, the last one wins.
-                            If sazba = "" And filReg > -1 Then
+                            If sazba = "" And filReg > -1 AndAlso Not DTData.Rows(row)(filReg).Equals(String.Empty) Then
                                 If ucetnicky1 = DTData.Rows(row)(filReg) Then sazba = "none"
                                 If ucetnicky2 = DTData.Rows(row)(filReg) Then sazba = "low"
                                 If ucetnicky3 = DTData.Rows(row)(filReg) Then sazba = "third"
@@ -902,10 +902,11 @@ Public Class SaveFakt
             listParam.Add(.TBDokl.Text)
 
             Dim poz As Integer = -1
-            ' FindString gives the first item starting with the text, or -1. The index is used
+            ' The item of the same text, else the first starting with it, or -1. The index is used
             ' directly on p2dAdr, so the combo items must be in the same order as the second
             ' dimension of p2dAdr.
-            If Not .CBAdr.Text = "" Then poz = .CBAdr.FindString(.CBAdr.Text)
+            If Not .CBAdr.Text = "" Then poz = .CBAdr.FindStringExact(.CBAdr.Text)
+            If poz = -1 And Not .CBAdr.Text = "" Then poz = .CBAdr.FindString(.CBAdr.Text)
 
             listParam.Add(.CBAdr.Items.Count)
             If .CBAdr.Items.Count > 0 And Not poz = -1 Then

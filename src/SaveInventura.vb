@@ -380,8 +380,8 @@ Public Class SaveInventura
         Dim sloupecDok(pGvData.Columns.Count - 1, pGvData.rows.Count - 1) As String
         For r = 0 To pGvData.rows.Count - 1
             For s = 0 To pGvData.Columns.Count - 1
-                ' DBNull cells become "" so the empty checks in DoWork treat them as blank.
-                If IsDBNull(pGvData.item(s, r).value) Then
+                ' DBNull and Nothing cells become "" so the empty checks in DoWork treat them as blank.
+                If IsDBNull(pGvData.item(s, r).value) Or IsNothing(pGvData.item(s, r).value) Then
                     sloupecDok(s, r) = ""
                 Else
                     sloupecDok(s, r) = pGvData.item(s, r).value
@@ -393,9 +393,10 @@ Public Class SaveInventura
         With Hlavni
             Dim radekAdresy As Integer = -1
             If Not .CBAdr.Text = "" Then
-                ' FindString returns -1 when no item matches. The address slots are then filled
-                ' with "".
-                radekAdresy = Hlavni.CBAdr.FindString(Hlavni.CBAdr.Text)
+                ' The item of the same text, else the first starting with it; -1 when no item
+                ' matches. The address slots are then filled with "".
+                radekAdresy = Hlavni.CBAdr.FindStringExact(Hlavni.CBAdr.Text)
+                If radekAdresy = -1 Then radekAdresy = Hlavni.CBAdr.FindString(Hlavni.CBAdr.Text)
             End If
             parametry(0) = sloupecDok
             parametry(1) = .PathPohoda

@@ -244,9 +244,7 @@ Public Class SaveObjednavka
                         writer.WriteEndElement()
 
                         If chbHead Then
-                            ' Only columns from index 1 up are accepted here and for the due date,
-                            ' while the issue date accepts index 0.
-                            If vybDatDuzp > 0 AndAlso p2dHlavicka(i).Count > vybDatDuzp AndAlso Not p2dHlavicka(i).Item(vybDatDuzp).Equals(String.Empty) Then
+                            If vybDatDuzp > -1 AndAlso p2dHlavicka(i).Count > vybDatDuzp AndAlso Not p2dHlavicka(i).Item(vybDatDuzp).Equals(String.Empty) Then
                                 tmpDatVyst = du.DejDatum(p2dHlavicka(i).Item(vybDatDuzp), vybDatum, "-", "rmd")
                                 If Not tmpDatVyst.Equals(String.Empty) Then
                                     ' The same source date becomes dateDelivery on issued orders
@@ -264,7 +262,7 @@ Public Class SaveObjednavka
                                 End If
                             End If
 
-                            If vybDatSplat > 0 AndAlso p2dHlavicka(i).Count > vybDatSplat AndAlso Not p2dHlavicka(i).Item(vybDatSplat).Equals(String.Empty) Then
+                            If vybDatSplat > -1 AndAlso p2dHlavicka(i).Count > vybDatSplat AndAlso Not p2dHlavicka(i).Item(vybDatSplat).Equals(String.Empty) Then
                                 tmpDatVyst = du.DejDatum(p2dHlavicka(i).Item(vybDatSplat), vybDatum, "-", "rmd")
                                 If Not tmpDatVyst.Equals(String.Empty) Then
                                     ' dateTo is written only for received orders.
@@ -598,7 +596,7 @@ Public Class SaveObjednavka
                                 ' The per-row VAT column is used only when no price column set a
                                 ' rate. It is matched against the texts entered on the form, and
                                 ' the last match wins here too.
-                                If polDph = "" And kcRadekDph > -1 Then
+                                If polDph = "" And kcRadekDph > -1 AndAlso p2dData(kcRadekDph, j) <> "" Then
                                     If vybDPH0 = p2dData(kcRadekDph, j) Then
                                         polDph = "none"
                                     End If
@@ -728,9 +726,10 @@ Public Class SaveObjednavka
             'Adresa
             Dim vybAdrInd As Integer = -1
             If Not .CBAdr.Text = "" Then
-                ' FindString returns the first item that starts with the typed text, or -1. With
+                ' The item of the typed text, else the first that starts with it, or -1. With
                 ' -1, all address fields are sent as "".
-                vybAdrInd = Hlavni.CBAdr.FindString(Hlavni.CBAdr.Text)
+                vybAdrInd = Hlavni.CBAdr.FindStringExact(Hlavni.CBAdr.Text)
+                If vybAdrInd = -1 Then vybAdrInd = Hlavni.CBAdr.FindString(Hlavni.CBAdr.Text)
             End If
             pargs(0) = data
             pargs(1) = .PathPohoda

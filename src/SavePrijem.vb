@@ -546,7 +546,7 @@ Public Class SavePrijem
                                 ' Used only when no total column gave a rate. The VAT cell is
                                 ' compared with the four labels typed in the form, the last match
                                 ' wins, and no match means no rateVAT element.
-                                If orgD = "" And pSloupDph > -1 Then
+                                If orgD = "" And pSloupDph > -1 AndAlso p2dData(pSloupDph, x) <> "" Then
                                     If pText0 = p2dData(pSloupDph, x) Then
                                         orgD = "none"
                                     End If
@@ -680,9 +680,10 @@ Public Class SavePrijem
 
             Dim pCislkoAdresa As Integer = -1
             If .CBAdr.Text <> "" Then
-                ' FindString gives the index of the first item that starts with the typed text, or
-                ' -1. That index selects the entry in p2dAdresa.
-                pCislkoAdresa = Hlavni.CBAdr.FindString(Hlavni.CBAdr.Text)
+                ' The index of the item of the typed text, else of the first that starts with it,
+                ' or -1. That index selects the entry in p2dAdresa.
+                pCislkoAdresa = Hlavni.CBAdr.FindStringExact(Hlavni.CBAdr.Text)
+                If pCislkoAdresa = -1 Then pCislkoAdresa = Hlavni.CBAdr.FindString(Hlavni.CBAdr.Text)
 
             End If
 

@@ -655,7 +655,7 @@ Public Class SaveProdejka
                                 End If
 
                                 'Sazba DPH
-                                If rateVAT = "" And odRowDph > -1 Then
+                                If rateVAT = "" And odRowDph > -1 AndAlso vData(odRowDph, v) <> "" Then
                                     If dph0 = vData(odRowDph, v) Then : rateVAT = "none" : End If
                                     If dph1 = vData(odRowDph, v) Then : rateVAT = "low" : End If
                                     If dph2 = vData(odRowDph, v) Then : rateVAT = "third" : End If
@@ -763,9 +763,10 @@ Public Class SaveProdejka
         'Nastavení pole a ošetření inputu od uživatele
         With Hlavni
             Dim indexAdr As Integer = -1
-            ' FindString returns the first item starting with the typed text, or -1. With -1, all
+            ' The item of the typed text, else the first starting with it, or -1. With -1, all
             ' address slots are sent empty.
-            If Not .CBAdr.Text = "" Then : indexAdr = Hlavni.CBAdr.FindString(Hlavni.CBAdr.Text) : End If
+            If Not .CBAdr.Text = "" Then : indexAdr = Hlavni.CBAdr.FindStringExact(Hlavni.CBAdr.Text) : End If
+            If indexAdr = -1 And Not .CBAdr.Text = "" Then : indexAdr = Hlavni.CBAdr.FindString(Hlavni.CBAdr.Text) : End If
 
             'Pole pro odeslání
             dp(0) = dpole

@@ -13,7 +13,7 @@ Public Class SaveVydej
     ''' <summary>
     ''' The main form stays disabled until BGW1_RunWorkerCompleted re-enables it, so a second send
     ''' can't start while the worker is busy. p2dAdresa is indexed (field, address), and the address
-    ''' is the CBAdr item that FindString matches.
+    ''' is the CBAdr item of the same text, else the first that starts with it.
     ''' </summary>
     Public Sub SaveDokl(p2dAdresa)
         Hlavni.Enabled = False
@@ -37,7 +37,8 @@ Public Class SaveVydej
         With Hlavni
             ' index stays -1 when the combo text is empty or matches no item, and then all address
             ' slots get "".
-            If .CBAdr.Text <> "" Then index = Hlavni.CBAdr.FindString(Hlavni.CBAdr.Text)
+            If .CBAdr.Text <> "" Then index = Hlavni.CBAdr.FindStringExact(Hlavni.CBAdr.Text)
+            If index = -1 And .CBAdr.Text <> "" Then index = Hlavni.CBAdr.FindString(Hlavni.CBAdr.Text)
             vstup(0) = dat : vstup(1) = .PathPohoda : vstup(2) = .IcZak : vstup(3) = .Database
             ' This is the last row index, not the count: 10 grid rows give 9. It is used as an
             ' inclusive upper bound in the item loop.
@@ -421,7 +422,7 @@ Public Class SaveVydej
                                 ' Fallback: the rate-code column is compared with the four form
                                 ' codes, and the last match wins. If nothing matches, no rateVAT
                                 ' element is written.
-                                If rate = "" And varCount > -1 Then
+                                If rate = "" And varCount > -1 AndAlso data(varCount, i) <> "" Then
                                     If cenaBezDPH = data(varCount, i) Then rate = "none"
                                     If cenaSnizene = data(varCount, i) Then rate = "low"
                                     If cenaVyssi = data(varCount, i) Then rate = "third"

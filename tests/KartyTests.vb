@@ -61,15 +61,16 @@ Public Class KartyTests
         Dim o As New Okno()
         Dim pohoda As String = Priprav(o)
         o.Spust(Sub(h)
-                    Nacti(h, "Kod;Mnozstvi;Dph;Celkem0;Celkem1;CelkemPlne;ProdejMj", "A1;3;;0;30;60;", "A2;0;21;;;121;15", "A3;2;12;;;;")
-                    h.NUDKodZas.Value = 1 : h.NUDMnozs.Value = 2 : h.NUDDph.Value = 3
-                    h.NUDCelkem0DPH.Value = 4 : h.NUDCelkem1Sniz.Value = 5 : h.NUDCelkemPlneDPH.Value = 6 : h.NUDCenaZaMjProdej.Value = 7
+                    Nacti(h, "Kod;Mnozstvi;Dph;Celkem0;Celkem1;CelkemPlne;ProdejMj;Cena", "A1;3;;0;30;60;;", "A2;0;21;;;121;15;", "A3;2;12;;;;;7", "A4;1;;;;;;5")
+                    h.NUDKodZas.Value = 1 : h.NUDMnozs.Value = 2 : h.NUDDph.Value = 3 : h.NUDCenaZaMj.Value = 8 : h.TBDph2.Text = ""
+                    h.NUDCelkem0DPH.Value = 4 : h.NUDCelkem1Sniz.Value = 5 : h.NUDCelkemPlneDPH.Value = 6 : h.NUDCenaZaMjProdej.Value = 7 : h.NUDCelkemPlneDPHProdej.Value = 6
                     Odesli(o, h)
                 End Sub)
         Dim karty = Zaznamy(pohoda, "Jednotka", "zasoba").Skip(1).Select(Function(k) String.Join(";", k.Skip(7).Take(4))).ToArray()
-        ' A zero total is skipped and the first nonzero one wins with its rate; with no quantity
-        ' the total is the unit price; without a price the rate comes from the VAT column, else full.
-        Assert.Equal({"10;low;;high", "121;high;15;high", ";low;;low"}, karty)
+        ' An empty unit price or a zero total is skipped and the first nonzero total wins with its
+        ' rate; with no quantity the total is the unit price; else the rate comes from a filled VAT
+        ' cell, else full.
+        Assert.Equal({"10;low;20;high", "121;high;15;high", "7;low;;low", "5;high;;high"}, karty)
     End Sub
 
     <Fact>

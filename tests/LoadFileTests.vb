@@ -100,6 +100,9 @@ Public Class LoadFileTests
                     Assert.Equal("2", h.LPolozek.Text)
                     Assert.Equal("Matka", h.GVData(1, 1).Value)
                     Assert.Equal("1 - F-7 / 2 - 15.1.2026", h.LHead.Text)
+                    Assert.True(h.NUDHeadCol.Enabled And Not h.NUDHeadRow.Enabled)
+                    h.ChBHeadCol.Checked = False
+                    Assert.True(h.NUDHeadRow.Enabled And Not h.NUDHeadCol.Enabled)
                 End Sub)
         Assert.Empty(o.Zpravy)
     End Sub

@@ -3,7 +3,7 @@ Imports PJK
 
 Public Class OdeslaniTests
     Private ReadOnly Dnes As String = Date.Today.ToString("yyyy-MM-dd")
-    Private ReadOnly Polozky() As String = {"K001;;Šroub;2;1,50;21;F1;HLAVNI/A1;87654321", "K002;;Matice;10;0,80;12;F1;HLAVNI/A1;87654321", ";8590003;Podložka;5;0,10;21;F1;HLAVNI/A1;87654321"}
+    Private ReadOnly Polozky() As String = {"K001;;Šroub;2;1,50;21;F1;HLAVNI/A1;87654321", "K002;;Matice;10;0,80;12;F1;HLAVNI/A1;87654321", ";8590003;Podložka;5;0,10;;F1;HLAVNI/A1;87654321"}
 
     ''' <summary>A working folder whose POHODA folder holds the stand-in with the database DB.</summary>
     Private Function Priprav() As Okno
@@ -45,7 +45,7 @@ Public Class OdeslaniTests
         Dim hlavicky() As String = {"vydejka;;D;87654321;Výdejka - import dokladu", "prijemka;;D;87654321;Příjemka - import dokladu",
             "issuedOrder;;D;87654321;Objednávka vydaná - import dokladu", "receivedOrder;;D;87654321;Objednávka přijatá - import dokladu",
             "inventoryLists;;D;;Inventurní seznam - import dokladu", "prodejka;;D;87654321;Prodejka - import dokladu", "issuedInvoice;F1;D;87654321;"}
-        Dim sCenou() As String = {"polozka;K001;;HLAVNI;Šroub;2;ks;;1.50;high", "polozka;K002;;HLAVNI;Matice;10;ks;;0.80;low", "polozka;;8590003;HLAVNI;Podložka;5;ks;;0.10;high"}
+        Dim sCenou() As String = {"polozka;K001;;HLAVNI;Šroub;2;ks;;1.50;high", "polozka;K002;;HLAVNI;Matice;10;ks;;0.80;low", "polozka;;8590003;HLAVNI;Podložka;5;ks;;0.10;"}
         Dim inventura() As String = {"polozka;K001;;HLAVNI;Šroub;2;ks;;;", "polozka;K002;;HLAVNI;Matice;10;ks;;;", "polozka;;8590003;HLAVNI;Podložka;5;ks;;;"}
         o.Spust(Sub(h)
                     Dim druhy() As RadioButton = {h.RBVydej, h.RBPrijem, h.RBObjVyd, h.RBObjPri, h.RBInventura, h.RBProdejka, h.RBFakV}

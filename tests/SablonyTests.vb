@@ -16,7 +16,7 @@ Public Class SablonyTests
                     h.NUDKodZas.Value = 2
                     h.NUDHeadRow.Value = 3
                     h.NUDHeadCol.Value = 4
-                    h.TBDokl.Text = "Výdej"
+                    h.TBDokl.Text = "Výdej;A"
                     h.BSaveSabl.PerformClick()
                     h.RBPrijem.Checked = True
                     Assert.Empty(nazvy())
@@ -28,25 +28,25 @@ Public Class SablonyTests
                     Assert.Equal(0D, h.NUDHeadCol.Value)
                     h.CBSablona.SelectedIndex = 0
                     Assert.Equal({2D, 3D, 4D}, {h.NUDKodZas.Value, h.NUDHeadRow.Value, h.NUDHeadCol.Value})
-                    Assert.Equal("Výdej", h.TBDokl.Text)
+                    Assert.Equal("Výdej;A", h.TBDokl.Text)
 
                     PriOtevreni("Přejmenovat šablonu", Sub(f)
-                                                           Ovl(f, "TBNazev").Text = "Odběratel"
+                                                           Ovl(f, "TBNazev").Text = "Odběratel;B"
                                                            f.AcceptButton.PerformClick()
                                                        End Sub)
                     h.BRenameSabl.PerformClick()
-                    Assert.Equal({"Odběratel"}, nazvy())
+                    Assert.Equal({"Odběratel;B"}, nazvy())
                     Assert.Equal(4D, h.NUDHeadCol.Value)
                     PriOtevreni("Kopírovat šablonu", Sub(f)
                                                          Ovl(f, "TBNazev").Text = "Kopie"
                                                          f.AcceptButton.PerformClick()
                                                      End Sub)
                     h.BKopieSabl.PerformClick()
-                    Assert.Equal({"Odběratel", "Kopie"}, nazvy())
+                    Assert.Equal({"Odběratel;B", "Kopie"}, nazvy())
                     Assert.True(h.Enabled)
                     PriOtevreni("Kopírovat šablonu", Sub(f) f.CancelButton.PerformClick())
                     h.BKopieSabl.PerformClick()
-                    h.CBSablona.Text = "Odběratel"
+                    h.CBSablona.Text = "Odběratel;B"
                     h.BDelSabl.PerformClick()
                     Assert.Equal({"Kopie"}, nazvy())
                     Assert.True(h.Enabled)

@@ -21,13 +21,18 @@ Public Class StartTests
                     Assert.Equal(3D, h.NUDOdRow.Value)
                     Assert.Equal("windows-1250", h.CBKodovani.Text)
                     Assert.True(Directory.Exists("xml") AndAlso Directory.Exists("data"))
-                    h.TBList.Text = "Druhy"
+                    h.TBList.Text = "Druhy;2"
+                    h.TBOddel.Text = ""
                 End Sub)
         Assert.Empty(o.Zpravy)
         Dim ulozeno() As String = File.ReadAllLines(Path.Combine(o.Slozka, "nastav.csv"))(0).Split(";"c)
-        Assert.Equal("Druhy", ulozeno(5))
         Assert.Equal("True", ulozeno(4))
         Assert.Equal("True", ulozeno(11))
+        o.Spust(Sub(h)
+                    Assert.Equal("Druhy;2", h.TBList.Text)
+                    Assert.Equal(";", h.TBOddel.Text)
+                    Assert.True(h.RBPrijem.Checked)
+                End Sub)
     End Sub
 
     <Fact>

@@ -107,6 +107,19 @@ Namespace PJK
             If IsNothing(txt) OrElse start >= txt.Length Then Return ""
             Return txt.Substring(start, Math.Min(delka, txt.Length - start))
         End Function
+
+        ''' <summary>
+        ''' A text for a field of a line split at ";" (a template, nastav.csv): its semicolons are kept
+        ''' as the unit separator character, so that they split no field.
+        ''' </summary>
+        Public Function BezStredniku(txt As String) As String
+            Return Replace(txt, ";", ChrW(31))
+        End Function
+
+        ''' <summary>The text of such a field as it was typed.</summary>
+        Public Function SeStredniky(txt As String) As String
+            Return Replace(txt, ChrW(31), ";")
+        End Function
     End Class
 
 End Namespace

@@ -2,7 +2,8 @@ Namespace PJK
 
     ''' <summary>
     ''' The templates of the column mapping, per document kind, in data\sablony.txt of the working
-    ''' folder: one template a line as the program builds it, field 0 the kind, field 1 the name.
+    ''' folder: one template a line as the program builds it, field 0 the kind, field 1 the name
+    ''' (its semicolons kept by StringWork.BezStredniku).
     ''' </summary>
     Public Class SablNast
 
@@ -22,7 +23,7 @@ Namespace PJK
         End Function
 
         Public Function DejSeznamSablon(typ As String) As String()
-            Return Nacti().Select(Function(r) r.Split(";"c)).Where(Function(p) p.Length > 1 AndAlso p(0) = typ).Select(Function(p) p(1)).ToArray()
+            Return Nacti().Select(Function(r) r.Split(";"c)).Where(Function(p) p.Length > 1 AndAlso p(0) = typ).Select(Function(p) New StringWork().SeStredniky(p(1))).ToArray()
         End Function
 
         Public Sub DelSabl(typ As String, nazev As String)
@@ -43,7 +44,7 @@ Namespace PJK
 
         Private Function Je(radek As String, typ As String, nazev As String) As Boolean
             Dim pole() As String = radek.Split(";"c)
-            Return pole.Length > 1 AndAlso pole(0) = typ AndAlso pole(1) = nazev
+            Return pole.Length > 1 AndAlso pole(0) = typ AndAlso pole(1) = New StringWork().BezStredniku(nazev)
         End Function
     End Class
 
@@ -75,7 +76,7 @@ Namespace PJK
             okno.Dispose()
             If ok Then
                 Dim pole() As String = radek.Split(";"c)
-                pole(1) = novy
+                pole(1) = New StringWork().BezStredniku(novy)
                 If akce = "renam" Then sabl.DelSabl(typ, nazev)
                 sabl.SaveSablona(typ, novy, "", String.Join(";", pole))
                 RaiseEvent CloseFormOk(novy)
