@@ -82,7 +82,7 @@ Partial Public Class Hlavni
 
     End Sub
 
-    Private Sub BSaveImp_Click(sender As Object, e As EventArgs) Handles BSaveSabl.Click
+    Private Sub BSaveSabl_Click(sender As Object, e As EventArgs) Handles BSaveSabl.Click
         If CBSablona.Text <> "" Then
             ' DejTypSablony runs before TypSabl is read, as in the other template handlers.
             obslSablona.DejTypSablony()
@@ -135,12 +135,12 @@ Partial Public Class Hlavni
                     saveVyd.SaveDokl(P2dAdresa)
                 Else
                     If RBPrijem.Checked = True Then
-                        Dim svePrij As New SavePrijem
-                        svePrij.SaveDokl(P2dAdresa)
+                        Dim savePrij As New SavePrijem
+                        savePrij.SaveDokl(P2dAdresa)
                     Else
                         If RBObjVyd.Checked = True Then
-                            Dim saveObjPri As New SaveObjednavka
-                            saveObjPri.SaveDokl(1, P2dAdresa)
+                            Dim saveObjVyd As New SaveObjednavka
+                            saveObjVyd.SaveDokl(1, P2dAdresa)
                         Else
                             If RBInventura.Checked = True Then
                                 Dim saveInv As New SaveInventura
@@ -155,8 +155,8 @@ Partial Public Class Hlavni
                                         Dim saveFakt As New SaveFakt
                                         saveFakt.SaveDokl(P2dAdresa)
                                     Else
-                                        Dim saveObjVyd As New SaveObjednavka
-                                        saveObjVyd.SaveDokl(2, P2dAdresa)
+                                        Dim saveObjPri As New SaveObjednavka
+                                        saveObjPri.SaveDokl(2, P2dAdresa)
                                     End If
                                 End If
                             End If
@@ -554,7 +554,7 @@ Partial Public Class Hlavni
         End If
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(sender As Object, e As EventArgs) Handles NUDDph.ValueChanged
+    Private Sub NUDDph_ValueChanged(sender As Object, e As EventArgs) Handles NUDDph.ValueChanged
         ' Below 1 there is no VAT column, so the rate fields are turned off.
         If NUDDph.Value < 1 Then
             TBDph0.Enabled = False

@@ -40,8 +40,8 @@ Public Class ObsluhaNastaveni
                 .CBFirma.Visible = .MultiLicence
                 ' Companies are loaded only for multi-licence, where their controls are visible.
                 If .MultiLicence = True Then 'načtení firmy
-                    Dim [of] As New ObsluhaFirmy
-                    [of].nactiFirmy()
+                    Dim obslFirmy As New ObsluhaFirmy
+                    obslFirmy.nactiFirmy()
                 End If
             End With
         Catch ex As Exception
