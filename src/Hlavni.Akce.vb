@@ -523,7 +523,7 @@ Partial Public Class Hlavni
         Dim leftPos As Integer = screenPosition.Left + ((screenPosition.Width - Me.Width) \ 2)
         Dim topPos As Integer = screenPosition.Top + ((screenPosition.Height - Me.Height) \ 2)
 
-        Me.Location() = New Point(leftPos, topPos)
+        Me.Location = New Point(leftPos, topPos)
     End Sub
 
     Private Sub NUDCenaZaMj_Leave(sender As Object, e As EventArgs) Handles NUDCenaZaMj.Leave

@@ -209,7 +209,7 @@ Partial Public Class Hlavni
         Dim i As Integer = 0
         Dim j As Integer = 0
         If Not IsNothing(nazCol) Then j = (nazCol.Length + 3) * 7
-        If Not IsNothing(txt) Then i = txt.ToString.Length * 7
+        If Not IsNothing(txt) Then i = txt.Length * 7
         If i < 50 Then i = 70
         If i < j Then i = j
         If i > 300 Then i = 300
@@ -232,7 +232,6 @@ Partial Public Class Hlavni
             GVData.Columns.Clear()
         End If
         If ok Then
-            Dim itm As New ListViewItem
             Dim pocitadlo As New MessagePJ
             Me.Activate()
             pocitadlo.Show()
@@ -287,10 +286,9 @@ Partial Public Class Hlavni
             LHead.Text = ""
             If head.Count > 0 Then
                 For i As Integer = 0 To head.Count - 1
-                    Dim jde As String = CStr(i + 1)
                     ' Builds e.g. "1 - A / 2 - B" from the header lines.
                     If i <> 0 Then LHead.Text = LHead.Text + " / "
-                    LHead.Text = LHead.Text & jde & " - " & head(i)
+                    LHead.Text = LHead.Text & (i + 1) & " - " & head(i)
                 Next
             End If
         End If

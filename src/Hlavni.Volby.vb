@@ -1,8 +1,6 @@
 Partial Public Class Hlavni
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     Private Sub ChBZalozKarty_CheckedChanged(sender As Object, e As EventArgs) Handles ChBZalozKarty.CheckedChanged
 
         ' The sale price fields can only be edited when stock cards are to be created.
@@ -33,7 +31,7 @@ Partial Public Class Hlavni
                 If i < GVData.Rows.Count - NUDCutRow.Value Then
                     GVData.Rows(i).DefaultCellStyle.BackColor = Color.White
                 Else
-                    GVData.Rows(i).DefaultCellStyle.BackColor() = Color.PeachPuff
+                    GVData.Rows(i).DefaultCellStyle.BackColor = Color.PeachPuff
                 End If
             Next
         End If

@@ -283,7 +283,7 @@ Public Class ObsluhaSablona
     ''' </summary>
     Public Sub NaplnCBSabl(ByVal pole)
         If pole.length() > 0 Then
-            For i As Object = 0 To pole.length() - 1 Step 1
+            For i As Integer = 0 To pole.length() - 1
                 If pole(i) <> Nothing Then
                     Hlavni.CBSablona.Items.Add(pole(i))
                 End If
