@@ -33,8 +33,8 @@ Public Class SaveObjednavka
             Dim pocetRadku As Integer = e.Argument.Item(6)
             Dim polText As String = e.Argument.Item(7)
             Dim kcKod As Integer = e.Argument.Item(8)
-            Dim kcName As Integer = e.Argument.Item(9)
-            Dim kcPopis As Integer = e.Argument.Item(10)
+            Dim kcEan As Integer = e.Argument.Item(9)
+            Dim kcNazev As Integer = e.Argument.Item(10)
             Dim kcMnoz As Integer = e.Argument.Item(11)
             Dim kcMj As Integer = e.Argument.Item(12)
             Dim kcDPH2 As Integer = e.Argument.Item(13)
@@ -43,10 +43,10 @@ Public Class SaveObjednavka
             Dim kcDPH0 As String = e.Argument.Item(17)
             Dim kcDPH1 As String = e.Argument.Item(18)
             Dim kcDPHHigh As String = e.Argument.Item(19)
-            Dim kcZkratitRadek As String = e.Argument.Item(20)
-            Dim kcFaktura As Integer = e.Argument.Item(21)
+            Dim vybOrezRadku As String = e.Argument.Item(20)
+            Dim kcDokl As Integer = e.Argument.Item(21)
 
-            Dim prefixCislaFaktur As String = e.Argument.Item(22)
+            Dim vybDokl As String = e.Argument.Item(22)
 
             Dim jeAdresa As Boolean = e.Argument.Item(24) > 0
             Dim vybAdresa As String = e.Argument.Item(25)
@@ -141,7 +141,7 @@ Public Class SaveObjednavka
 
             Dim vybZarok As String = e.Argument.Item(58)
 
-            Dim vybCleneni As String = e.Argument.Item(59)
+            Dim kcSklad As String = e.Argument.Item(59)
 
             Dim vybIc As Integer = e.Argument.Item(60)
 
@@ -400,8 +400,8 @@ Public Class SaveObjednavka
                         ' place, which is harmless only because no iteration follows. Example: 50
                         ' rows gives pocetRadku 49, and a trim of 2 leaves 47 as the last row
                         ' used.
-                        If i = pocet And kcZkratitRadek > 0 Then
-                            pocetRadku = CInt(pocetRadku - kcZkratitRadek)
+                        If i = pocet And vybOrezRadku > 0 Then
+                            pocetRadku = CInt(pocetRadku - vybOrezRadku)
                         End If
                         ' The upper bound is inclusive, because pocetRadku holds the last row
                         ' index, not the row count.
@@ -419,8 +419,8 @@ Public Class SaveObjednavka
 
                             Dim validNot As Boolean = True
                             ' When a document column is chosen, only rows whose cell equals the
-                            ' prefix text exactly are exported.
-                            If kcFaktura > -1 AndAlso Not prefixCislaFaktur = p2dData(kcFaktura, j) Then
+                            ' document id typed on the form exactly are exported.
+                            If kcDokl > -1 AndAlso Not vybDokl = p2dData(kcDokl, j) Then
                                 validNot = False
                             End If
                             Dim validCena As Boolean = True
@@ -445,12 +445,12 @@ Public Class SaveObjednavka
                             If validNot And validCena Then
                                 writer.WriteStartElement("ord", "orderItem", Nothing)
 
-                                If kcKod > -1 Or kcName > -1 Then
+                                If kcKod > -1 Or kcEan > -1 Then
                                     writer.WriteStartElement("ord", "stockItem", Nothing)
                                     ' A per-row store from the classification column overrides the
                                     ' store chosen on the form for this item only.
-                                    If vybCleneni > -1 Then
-                                        vybSklad = loadFile.DejSklad(p2dData(vybCleneni, j))
+                                    If kcSklad > -1 Then
+                                        vybSklad = loadFile.DejSklad(p2dData(kcSklad, j))
                                     End If
                                     If Not vybSklad = "" Then
                                         writer.WriteStartElement("typ", "store", Nothing)
@@ -470,10 +470,10 @@ Public Class SaveObjednavka
                                             writer.WriteEndElement()
                                         End If
                                     End If
-                                    If kcName > -1 Then
-                                        If Not p2dData(kcName, j) = "" Then
+                                    If kcEan > -1 Then
+                                        If Not p2dData(kcEan, j) = "" Then
                                             writer.WriteStartElement("typ", "EAN", Nothing)
-                                            writer.WriteValue(p2dData(kcName, j))
+                                            writer.WriteValue(p2dData(kcEan, j))
                                             writer.WriteEndElement()
                                         End If
                                     End If
@@ -511,12 +511,12 @@ Public Class SaveObjednavka
                                     writer.WriteEndElement()
                                 End If
 
-                                If kcPopis > -1 Then
-                                    If Not p2dData(kcPopis, j) = "" Then
+                                If kcNazev > -1 Then
+                                    If Not p2dData(kcNazev, j) = "" Then
                                         writer.WriteStartElement("ord", "text", Nothing)
                                         ' The description is passed through GetSubstring from
                                         ' position 0 with length 90.
-                                        Dim tmpText As String = New PJK.StringWork().GetSubstring(p2dData(kcPopis, j), 0, 90)
+                                        Dim tmpText As String = New PJK.StringWork().GetSubstring(p2dData(kcNazev, j), 0, 90)
                                         writer.WriteValue(tmpText)
                                         writer.WriteEndElement()
                                     End If
