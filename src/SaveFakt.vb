@@ -224,12 +224,12 @@ Public Class SaveFakt
             Dim DTData As DataTable = e.Argument(0)
             Dim cesPohoda As String = e.Argument(1)
             Dim ICO As String = e.Argument(2)
-            Dim ICZak As String = e.Argument(3)
-            Dim saveNameFile As String = e.Argument(4)
+            Dim databaze As String = e.Argument(3)
+            Dim jmenoUziv As String = e.Argument(4)
 
-            Dim database As String = e.Argument(5)
+            Dim hesloUziv As String = e.Argument(5)
             Dim num As Integer = e.Argument(6)
-            Dim typLoad As String = e.Argument(7)
+            Dim typDokl As String = e.Argument(7)
             Dim pozPoradKod As Integer = e.Argument(8)
             Dim pozEan As Integer = e.Argument(9)
             Dim pozNazZas As Integer = e.Argument(10)
@@ -262,13 +262,13 @@ Public Class SaveFakt
             Dim ucetnicky3 As String = e.Argument(36)
             Dim ucetnicky4 As String = e.Argument(37)
 
-            ' The first and second ";"-separated fields from dejFirmu replace ICO and ICZak when
+            ' The first and second ";"-separated fields from dejFirmu replace ICO and databaze when
             ' they are not empty. An empty result keeps the values from the form.
-            Dim cesPoh As String = New CisFirmyFunkce().dejFirmu(e.Argument(38))
-            If Not cesPoh.Equals("") Then
-                Dim radekDB As String() = cesPoh.Split(";")
+            Dim udajeFirmy As String = New CisFirmyFunkce().dejFirmu(e.Argument(38))
+            If Not udajeFirmy.Equals("") Then
+                Dim radekDB As String() = udajeFirmy.Split(";")
                 If radekDB.Length > 0 AndAlso Not radekDB(0).Equals("") Then ICO = radekDB(0)
-                If radekDB.Length > 1 AndAlso Not radekDB(1).Equals("") Then ICZak = radekDB(1)
+                If radekDB.Length > 1 AndAlso Not radekDB(1).Equals("") Then databaze = radekDB(1)
             End If
 
             Dim vstupFaktura As Boolean = e.Argument(39)
@@ -334,7 +334,7 @@ Public Class SaveFakt
                 ' current directory, so each pass overwrites the previous file and it must be
                 ' handed over below before the next pass starts. The folder must already exist,
                 ' since XmlWriter.Create does not create directories.
-                Using writer As XmlWriter = XmlWriter.Create(System.IO.Directory.GetCurrentDirectory() & "\xml\" & typLoad & ".xml", settings)
+                Using writer As XmlWriter = XmlWriter.Create(System.IO.Directory.GetCurrentDirectory() & "\xml\" & typDokl & ".xml", settings)
                     writer.WriteStartDocument()
                     writer.WriteStartElement("dat", "dataPack", "http://www.stormware.cz/schema/version_2/data.xsd")
                     ' The typ and inv prefixes are declared on the root so that later elements
@@ -342,16 +342,16 @@ Public Class SaveFakt
                     ' declarations must stay ahead of any typ or inv element.
                     writer.WriteAttributeString("xmlns", "typ", Nothing, "http://www.stormware.cz/schema/version_2/type.xsd")
                     writer.WriteAttributeString("xmlns", "inv", Nothing, "http://www.stormware.cz/schema/version_2/invoice.xsd")
-                    writer.WriteAttributeString("note", GetNoteDokl(typLoad))
+                    writer.WriteAttributeString("note", GetNoteDokl(typDokl))
                     ' & binds looser than +, so the number is added first. numDoklad 0 with type
                     ' "fakV" gives "Imp_fak_vyd1".
-                    writer.WriteAttributeString("id", GetIdDokl(typLoad) & numDoklad + 1)
+                    writer.WriteAttributeString("id", GetIdDokl(typDokl) & numDoklad + 1)
                     writer.WriteAttributeString("version", "2.0")
                     writer.WriteAttributeString("application", Application.ProductName)
                     writer.WriteAttributeString("ico", ICO)
 
                     writer.WriteStartElement("dat", "dataPackItem", Nothing)
-                    writer.WriteAttributeString("id", GetIdDokl(typLoad) & numDoklad + 1)
+                    writer.WriteAttributeString("id", GetIdDokl(typDokl) & numDoklad + 1)
                     writer.WriteAttributeString("version", "2.0")
 
                     writer.WriteStartElement("inv", "invoice", Nothing)
@@ -360,7 +360,7 @@ Public Class SaveFakt
                     writer.WriteStartElement("inv", "invoiceHeader", Nothing)
 
                     writer.WriteStartElement("inv", "invoiceType", Nothing)
-                    writer.WriteValue(GetTypeDokl(typLoad))
+                    writer.WriteValue(GetTypeDokl(typDokl))
                     writer.WriteEndElement()
 
                     If paramSklad Then
@@ -751,8 +751,8 @@ Public Class SaveFakt
 
                 ' These calls come after End Using so the file is flushed and closed before it is
                 ' handed to the accounting system.
-                kontrXml.DejIni(typLoad, ICZak)
-                errString = (errString & vbCrLf & kontrXml.VolejPohodu(typLoad, cesPohoda, saveNameFile, database, False)).Trim()
+                kontrXml.DejIni(typDokl, databaze)
+                errString = (errString & vbCrLf & kontrXml.VolejPohodu(typDokl, cesPohoda, jmenoUziv, hesloUziv, False)).Trim()
             Next
 
             ' errString gathers the errors of every document.
