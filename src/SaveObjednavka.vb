@@ -39,7 +39,7 @@ Public Class SaveObjednavka
             Dim kcMj As Integer = e.Argument.Item(12)
             Dim kcDPH2 As Integer = e.Argument.Item(13)
             Dim kcCena As Integer = e.Argument.Item(14)
-            Dim chbVynech As Boolean = e.Argument.Item(15)
+            Dim chbVynechBezMn As Boolean = e.Argument.Item(15)
             Dim kcDPH0 As String = e.Argument.Item(17)
             Dim kcDPH1 As String = e.Argument.Item(18)
             Dim kcDPHHigh As String = e.Argument.Item(19)
@@ -145,7 +145,7 @@ Public Class SaveObjednavka
 
             Dim vybIc As Integer = e.Argument.Item(60)
 
-            Dim vybuzpesPoloz As Boolean = e.Argument.Item(61)
+            Dim chbVynechBezKodu As Boolean = e.Argument.Item(61)
 
             Dim loadFile As PJK.LoadFile = New PJK.LoadFile
 
@@ -417,32 +417,32 @@ Public Class SaveObjednavka
                                 Exit For
                             End If
 
-                            Dim validNot As Boolean = True
+                            Dim validRadek As Boolean = True
                             ' When a document column is chosen, only rows whose cell equals the
                             ' document id typed on the form exactly are exported.
                             If kcDokl > -1 AndAlso Not vybDokl = p2dData(kcDokl, j) Then
-                                validNot = False
+                                validRadek = False
                             End If
-                            Dim validCena As Boolean = True
+                            Dim validMnoz As Boolean = True
                             ' With the option on, rows with an empty quantity, or a quantity that
                             ' DejCisloVypocet evaluates to 0 or less, are skipped.
-                            If chbVynech Then
+                            If chbVynechBezMn Then
                                 If kcMnoz > -1 Then
                                     If p2dData(kcMnoz, j) = "" Then
-                                        validCena = False
+                                        validMnoz = False
                                     End If
                                     If cis.DejCisloVypocet(p2dData(kcMnoz, j)) <= 0 Then
-                                        validCena = False
+                                        validMnoz = False
                                     End If
                                 End If
                             End If
 
                             ' With the option on, rows with an empty code are skipped.
-                            If kcKod > -1 AndAlso (p2dData(kcKod, j).Equals(String.Empty) And vybuzpesPoloz) Then
-                                validNot = False
+                            If kcKod > -1 AndAlso (p2dData(kcKod, j).Equals(String.Empty) And chbVynechBezKodu) Then
+                                validRadek = False
                             End If
 
-                            If validNot And validCena Then
+                            If validRadek And validMnoz Then
                                 writer.WriteStartElement("ord", "orderItem", Nothing)
 
                                 If kcKod > -1 Or kcEan > -1 Then
