@@ -230,19 +230,19 @@ Public Class SaveFakt
             Dim hesloUziv As String = e.Argument(5)
             Dim num As Integer = e.Argument(6)
             Dim typDokl As String = e.Argument(7)
-            Dim pozPoradKod As Integer = e.Argument(8)
+            Dim pozKodZas As Integer = e.Argument(8)
             Dim pozEan As Integer = e.Argument(9)
             Dim pozNazZas As Integer = e.Argument(10)
             Dim pozMnozs As Integer = e.Argument(11)
-            Dim pozMeja As Integer = e.Argument(12)
+            Dim pozMj As Integer = e.Argument(12)
             Dim pozCelkem2Sniz As Integer = e.Argument(13)
             Dim pozCenaZaMj As Integer = e.Argument(14)
-            Dim pozVynech As Boolean = e.Argument(15)
+            Dim vynechBezMn As Boolean = e.Argument(15)
             Dim pozCelkem0 As Integer = e.Argument(16)
             Dim pozCelkem1 As Integer = e.Argument(17)
-            Dim pozCelkem2 As Integer = e.Argument(18)
-            Dim pozCutRow As Integer = e.Argument(19)
-            Dim rozdCiselkFak As Integer = e.Argument(20)
+            Dim pozCelkemPlne As Integer = e.Argument(18)
+            Dim cutRow As Integer = e.Argument(19)
+            Dim pozDokl As Integer = e.Argument(20)
             Dim filtrDokl As String = e.Argument(21)
             If e.Argument(22) > 0 Then
             End If
@@ -256,11 +256,11 @@ Public Class SaveFakt
             Dim uctNarCentrum As String = e.Argument(30)
             Dim uctNarZakazka As String = e.Argument(31)
             Dim uctParPartner As String = e.Argument(32)
-            Dim filReg As Integer = e.Argument(33)
-            Dim ucetnicky1 As String = e.Argument(34)
-            Dim ucetnicky2 As String = e.Argument(35)
-            Dim ucetnicky3 As String = e.Argument(36)
-            Dim ucetnicky4 As String = e.Argument(37)
+            Dim pozDph As Integer = e.Argument(33)
+            Dim kodDph0 As String = e.Argument(34)
+            Dim kodDph1 As String = e.Argument(35)
+            Dim kodDph2 As String = e.Argument(36)
+            Dim kodDphHigh As String = e.Argument(37)
 
             ' The first and second ";"-separated fields from dejFirmu replace ICO and databaze when
             ' they are not empty. An empty result keeps the values from the form.
@@ -307,7 +307,7 @@ Public Class SaveFakt
             Dim zaokrPohoda As String = e.Argument(56)
             Dim pozSklad As String = e.Argument(57)
             Dim pozTypDoklad As Integer = e.Argument(58)
-            Dim filtProdukt As Boolean = e.Argument(59)
+            Dim vynechBezKodu As Boolean = e.Argument(59)
 
 
             Dim fileLoad As New LoadFile()
@@ -513,10 +513,10 @@ Public Class SaveFakt
                             End If
                         Next
                     End If
-                    ' pozCutRow is a row count, not a column, and it only shortens the last
-                    ' document. With 10 grid rows num is 9, and pozCutRow 2 makes row 7 the last
+                    ' cutRow is a row count, not a column, and it only shortens the last
+                    ' document. With 10 grid rows num is 9, and cutRow 2 makes row 7 the last
                     ' item, so rows 8 and 9 are left out.
-                    If numDoklad = num0 And pozCutRow > 0 Then num -= pozCutRow
+                    If numDoklad = num0 And cutRow > 0 Then num -= cutRow
 
                     For row As Integer = pozStart To num
                         'zistenie či ide o ten istý doklad 
@@ -538,12 +538,12 @@ Public Class SaveFakt
 
                         'filter produktov ------------------------------
                         Dim oKTovar As Boolean = True
-                        ' Rows with an empty or DBNull value in column rozdCiselkFak pass. Any
+                        ' Rows with an empty or DBNull value in column pozDokl pass. Any
                         ' other value must equal filtrDokl, or the row is skipped.
-                        If rozdCiselkFak > -1 Then
+                        If pozDokl > -1 Then
 
-                            If kontrXml.NotEmptyOrDbNull(DTData.Rows(row)(rozdCiselkFak)) Then
-                                If filtrDokl <> DTData.Rows(row)(rozdCiselkFak) Then oKTovar = False
+                            If kontrXml.NotEmptyOrDbNull(DTData.Rows(row)(pozDokl)) Then
+                                If filtrDokl <> DTData.Rows(row)(pozDokl) Then oKTovar = False
                             End If
 
                         End If
@@ -551,14 +551,14 @@ Public Class SaveFakt
                         ' Equals(String.Empty) matches only an empty string, so a DBNull cell
                         ' counts as filled in this and the other emptiness checks. Cells hold ""
                         ' instead of DBNull only when GetParam copied the grid itself.
-                        If pozPoradKod > -1 Then
-                            If DTData.Rows(row)(pozPoradKod).Equals(String.Empty) And filtProdukt Then oKTovar = False
+                        If pozKodZas > -1 Then
+                            If DTData.Rows(row)(pozKodZas).Equals(String.Empty) And vynechBezKodu Then oKTovar = False
                         End If
 
                         If oKTovar Then
                             writer.WriteStartElement("inv", "invoiceItem", Nothing)
 
-                            If pozPoradKod > -1 Or pozEan > -1 Then
+                            If pozKodZas > -1 Or pozEan > -1 Then
                                 writer.WriteStartElement("inv", "stockItem", Nothing)
 
                                 If CDbl(pozSklad) > -1 Then uctNarSkladStr = fileLoad.DejSklad(DTData.Rows(row)(CInt(pozSklad)))
@@ -574,10 +574,10 @@ Public Class SaveFakt
                                 uctNarSkladStr = e.Argument(29)
 
                                 writer.WriteStartElement("typ", "stockItem", Nothing)
-                                If pozPoradKod > -1 Then
-                                    If Not DTData.Rows(row)(pozPoradKod).Equals(String.Empty) Then
+                                If pozKodZas > -1 Then
+                                    If Not DTData.Rows(row)(pozKodZas).Equals(String.Empty) Then
                                         writer.WriteStartElement("typ", "ids", Nothing)
-                                        writer.WriteValue(DTData.Rows(row)(pozPoradKod))
+                                        writer.WriteValue(DTData.Rows(row)(pozKodZas))
                                         writer.WriteEndElement()
                                     End If
                                 End If
@@ -612,10 +612,10 @@ Public Class SaveFakt
 
                             ' A set but empty unit column writes no unit. With no unit column set,
                             ' "ks" is written.
-                            If pozMeja > -1 Then
-                                If Not DTData.Rows(row)(pozMeja).Equals(String.Empty) Then
+                            If pozMj > -1 Then
+                                If Not DTData.Rows(row)(pozMj).Equals(String.Empty) Then
                                     writer.WriteStartElement("inv", "unit", Nothing)
-                                    writer.WriteValue(DTData.Rows(row)(pozMeja))
+                                    writer.WriteValue(DTData.Rows(row)(pozMj))
                                     writer.WriteEndElement()
                                 End If
                             Else
@@ -635,7 +635,7 @@ Public Class SaveFakt
                             End If
 
                             ' Only the first filled column among pozCelkem0, pozCelkem1,
-                            ' pozCelkem2Sniz and pozCelkem2 becomes the price, because jeCena
+                            ' pozCelkem2Sniz and pozCelkemPlne becomes the price, because jeCena
                             ' blocks the rest. A unit price is added whenever its column is
                             ' filled. homeCurrency is written even when no price goes into it.
                             Dim jeCena As Boolean = False
@@ -664,10 +664,10 @@ Public Class SaveFakt
                                     jeCena = True
                                 End If
                             End If
-                            If pozCelkem2 > -1 Then
-                                If Not DTData.Rows(row)(pozCelkem2).Equals(String.Empty) And Not jeCena Then
+                            If pozCelkemPlne > -1 Then
+                                If Not DTData.Rows(row)(pozCelkemPlne).Equals(String.Empty) And Not jeCena Then
                                     writer.WriteStartElement("typ", "price", Nothing)
-                                    writer.WriteValue(cis.DejCisloPohoda(DTData.Rows(row)(pozCelkem2)))
+                                    writer.WriteValue(cis.DejCisloPohoda(DTData.Rows(row)(pozCelkemPlne)))
                                     writer.WriteEndElement()
                                     jeCena = True
                                 End If
@@ -688,7 +688,7 @@ Public Class SaveFakt
                             ' Later checks overwrite earlier ones, so the rate follows the order
                             ' none, low, third, high with the last filled column winning, while
                             ' the price above takes the first filled one. With pozCelkem0 and
-                            ' pozCelkem2 both filled, the price comes from pozCelkem0 and rateVAT
+                            ' pozCelkemPlne both filled, the price comes from pozCelkem0 and rateVAT
                             ' is "high".
                             Dim sazba As String = ""
                             If pozCelkem0 > -1 Then
@@ -703,18 +703,18 @@ Public Class SaveFakt
                                 If Not DTData.Rows(row)(pozCelkem2Sniz).Equals(String.Empty) Then sazba = "third"
                             End If
 
-                            If pozCelkem2 > -1 Then
-                                If Not DTData.Rows(row)(pozCelkem2).Equals(String.Empty) Then sazba = "high"
+                            If pozCelkemPlne > -1 Then
+                                If Not DTData.Rows(row)(pozCelkemPlne).Equals(String.Empty) Then sazba = "high"
                             End If
 
                             ' Only when no total column is filled does the rate come from column
-                            ' filReg, compared with the four texts from the form. If several texts
+                            ' pozDph, compared with the four texts from the form. If several texts
                             ' match, the last one wins.
-                            If sazba = "" And filReg > -1 AndAlso Not DTData.Rows(row)(filReg).Equals(String.Empty) Then
-                                If ucetnicky1 = DTData.Rows(row)(filReg) Then sazba = "none"
-                                If ucetnicky2 = DTData.Rows(row)(filReg) Then sazba = "low"
-                                If ucetnicky3 = DTData.Rows(row)(filReg) Then sazba = "third"
-                                If ucetnicky4 = DTData.Rows(row)(filReg) Then sazba = "high"
+                            If sazba = "" And pozDph > -1 AndAlso Not DTData.Rows(row)(pozDph).Equals(String.Empty) Then
+                                If kodDph0 = DTData.Rows(row)(pozDph) Then sazba = "none"
+                                If kodDph1 = DTData.Rows(row)(pozDph) Then sazba = "low"
+                                If kodDph2 = DTData.Rows(row)(pozDph) Then sazba = "third"
+                                If kodDphHigh = DTData.Rows(row)(pozDph) Then sazba = "high"
                             End If
 
                             If sazba <> "" Then
