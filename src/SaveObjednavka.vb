@@ -95,47 +95,47 @@ Public Class SaveObjednavka
             Dim sparovatSampleIni As String = e.Argument.Item(44)
             Dim sparovatSampleRow As Integer = e.Argument.Item(45)
 
-            Dim pathHead As String = e.Argument.Item(46)
+            Dim textHlavicky As String = e.Argument.Item(46)
             Dim chbHead As Boolean = e.Argument.Item(47)
 
-            Dim radek As List(Of Integer) = New List(Of Integer)
+            Dim sloupceHlavicky As List(Of Integer) = New List(Of Integer)
 
             Dim vybCisFak As Integer = e.Argument.Item(48)
 
-            radek.Add(vybCisFak)
+            sloupceHlavicky.Add(vybCisFak)
 
             Dim vybVarSym As Integer = e.Argument.Item(49)
 
-            radek.Add(vybVarSym)
+            sloupceHlavicky.Add(vybVarSym)
 
             Dim vybDatVyst As Integer = e.Argument.Item(50)
 
-            radek.Add(vybDatVyst)
+            sloupceHlavicky.Add(vybDatVyst)
 
             Dim vybDatDuzp As Integer = e.Argument.Item(51)
 
-            radek.Add(vybDatDuzp)
+            sloupceHlavicky.Add(vybDatDuzp)
 
             Dim vybDatSplat As Integer = e.Argument.Item(52)
 
-            radek.Add(vybDatSplat)
+            sloupceHlavicky.Add(vybDatSplat)
 
             Dim vybText As Integer = e.Argument.Item(53)
 
-            radek.Add(vybText)
+            sloupceHlavicky.Add(vybText)
 
             Dim vybZpusUhr As Integer = e.Argument.Item(54)
 
-            radek.Add(vybZpusUhr)
+            sloupceHlavicky.Add(vybZpusUhr)
 
 
             Dim vybStr As Integer = e.Argument.Item(55)
 
-            radek.Add(vybStr)
+            sloupceHlavicky.Add(vybStr)
 
             Dim vybZakInd As Integer = e.Argument.Item(56)
 
-            radek.Add(vybZakInd)
+            sloupceHlavicky.Add(vybZakInd)
 
             Dim vybDatum As String = e.Argument.Item(57)
 
@@ -143,7 +143,7 @@ Public Class SaveObjednavka
 
             Dim kcSklad As String = e.Argument.Item(59)
 
-            Dim vybIc As Integer = e.Argument.Item(60)
+            Dim vybIcPartner As Integer = e.Argument.Item(60)
 
             Dim chbVynechBezKodu As Boolean = e.Argument.Item(61)
 
@@ -152,13 +152,13 @@ Public Class SaveObjednavka
             Dim pathZaokr As String = loadFile.GetZaokrouhleni(vybZarok)
 
             Dim p2dHlavicka As List(Of List(Of String)) = New List(Of List(Of String))
-            If Not pathHead.Equals(String.Empty) Then
-                p2dHlavicka.Add(loadFile.GetHead(pathHead))
+            If Not textHlavicky.Equals(String.Empty) Then
+                p2dHlavicka.Add(loadFile.GetHead(textHlavicky))
             End If
             If sparovatPodleHead Then
                 ' When pairing by header, the header list built from the grid data replaces any
-                ' header loaded from pathHead.
-                p2dHlavicka = loadFile.GetHeadXml(p2dData, radek, vybCisFak)
+                ' header loaded from textHlavicky.
+                p2dHlavicka = loadFile.GetHeadXml(p2dData, sloupceHlavicky, vybCisFak)
             End If
 
             Dim du As PJK.DateWork = New PJK.DateWork
@@ -299,12 +299,12 @@ Public Class SaveObjednavka
                         ' A partner IČO taken from the header wins. The address id chosen on the
                         ' form is written only when no IČO was written.
                         If chbHead Then
-                            If vybIc > -1 And p2dHlavicka(i).Count > vybIc Then
+                            If vybIcPartner > -1 And p2dHlavicka(i).Count > vybIcPartner Then
                                 writer.WriteStartElement("ord", "partnerIdentity", Nothing)
                                 writer.WriteStartElement("typ", "address", Nothing)
                                 writer.WriteAttributeString("linkToAddress", "true")
                                 writer.WriteStartElement("typ", "ico", Nothing)
-                                writer.WriteValue(p2dHlavicka(i).Item(vybIc))
+                                writer.WriteValue(p2dHlavicka(i).Item(vybIcPartner))
                                 writer.WriteEndElement()
                                 writer.WriteEndElement()
                                 writer.WriteEndElement()
