@@ -32,23 +32,23 @@ Public Class SavePrijem
             Dim pDataBaze As String = e.Argument(3)
             Dim pNameUziv As String = e.Argument(4)
             Dim pPassUziv As String = e.Argument(5)
-            Dim pPocRadek As Integer = e.Argument(6)
+            Dim pPosledniRadek As Integer = e.Argument(6)
             Dim pTypDokl As String = e.Argument(7)
             Dim pSloupKodSkl As Integer = e.Argument(8)
             Dim pSloupEan As Integer = e.Argument(9)
             Dim pSloupNazev As Integer = e.Argument(10)
-            Dim pSloupPocDav As Integer = e.Argument(11)
+            Dim pSloupMnozstvi As Integer = e.Argument(11)
             Dim pSloupMj As Integer = e.Argument(12)
-            Dim pSloupCelkemBezDph As Integer = e.Argument(13)
-            Dim pSloupCenaBezDph As Integer = e.Argument(14)
+            Dim pSloupCelkem2Sniz As Integer = e.Argument(13)
+            Dim pSloupCenaZaMj As Integer = e.Argument(14)
             Dim pVynechRadkySMnul As Boolean = e.Argument(15)
 
             Dim pSloupCelkemDph0 As String = e.Argument(17)
-            Dim pSloupCelkemDph5 As String = e.Argument(18)
-            Dim pSloupCelkemS5 As String = e.Argument(19)
+            Dim pSloupCelkem1Sniz As String = e.Argument(18)
+            Dim pSloupCelkemPlneDph As String = e.Argument(19)
             Dim pRadekZapatiDok As String = e.Argument(20)
             Dim pSloupDokl As Integer = e.Argument(21)
-            Dim pText As String = e.Argument(22)
+            Dim pVybDokl As String = e.Argument(22)
 
             ' Argument 24 is the number of items in the address list.
             Dim pJeAdresa As Boolean = e.Argument(24) > 0
@@ -64,10 +64,10 @@ Public Class SavePrijem
             Dim pZak As String = e.Argument(33)
             Dim pCastText As String = e.Argument(34)
             Dim pSloupDph As Integer = e.Argument(35)
-            Dim pText0 As String = e.Argument(36)
-            Dim pText5 As String = e.Argument(37)
-            Dim pText22 As String = e.Argument(38)
-            Dim pTextHigh As String = e.Argument(39)
+            Dim pKodDph0 As String = e.Argument(36)
+            Dim pKodDph1Sniz As String = e.Argument(37)
+            Dim pKodDph2Sniz As String = e.Argument(38)
+            Dim pKodDphPlne As String = e.Argument(39)
 
             Dim pFirma As String = New PJK.CisFirmyFunkce().dejFirmu(CStr(e.Argument(40)))
 
@@ -333,14 +333,14 @@ Public Class SavePrijem
                             Next
                         End If
 
-                        ' Footer rows are cut only from the last document. pPocRadek is the last
+                        ' Footer rows are cut only from the last document. pPosledniRadek is the last
                         ' row index and the loop below includes it. With 20 rows (index 19) and 2
                         ' footer rows, the last document stops at index 17.
                         If i = count And pRadekZapatiDok > 0 Then
-                            pPocRadek = CInt(pPocRadek - pRadekZapatiDok)
+                            pPosledniRadek = CInt(pPosledniRadek - pRadekZapatiDok)
                         End If
 
-                        For x = poc0 To pPocRadek
+                        For x = poc0 To pPosledniRadek
                             ' When the first row is a header and rows are split into documents,
                             ' the document ends at the first row whose key is non-empty and
                             ' different from this header's key. Rows with an empty key stay in the
@@ -354,7 +354,7 @@ Public Class SavePrijem
                             ' When a document column is set, only rows whose cell equals the text
                             ' typed in the form are taken.
                             If pSloupDokl > -1 Then
-                                If pText <> p2dData(pSloupDokl, x) Then
+                                If pVybDokl <> p2dData(pSloupDokl, x) Then
                                     prepis0 = False
                                 End If
                             End If
@@ -364,11 +364,11 @@ Public Class SavePrijem
 
                             ' With this option on, rows whose quantity is empty or not above zero
                             ' are skipped.
-                            If pVynechRadkySMnul AndAlso pSloupPocDav > -1 Then
-                                If p2dData(pSloupPocDav, x) = "" Then
+                            If pVynechRadkySMnul AndAlso pSloupMnozstvi > -1 Then
+                                If p2dData(pSloupMnozstvi, x) = "" Then
                                     prepis1 = False
                                 End If
-                                If CDbl(cis.DejCisloVypocet(p2dData(pSloupPocDav, x))) <= 0 Then
+                                If CDbl(cis.DejCisloVypocet(p2dData(pSloupMnozstvi, x))) <= 0 Then
                                     prepis1 = False
                                 End If
                             End If
@@ -431,10 +431,10 @@ Public Class SavePrijem
                                 ' A quantity column that is set but empty writes no quantity,
                                 ' while no quantity column at all writes 1. The unit below follows
                                 ' the same pattern with "ks".
-                                If pSloupPocDav > -1 Then
-                                    If p2dData(pSloupPocDav, x) <> "" Then
+                                If pSloupMnozstvi > -1 Then
+                                    If p2dData(pSloupMnozstvi, x) <> "" Then
                                         writer.WriteStartElement("pri", "quantity", Nothing)
-                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(pSloupPocDav, x)))
+                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(pSloupMnozstvi, x)))
                                         writer.WriteEndElement()
                                     End If
                                 Else
@@ -482,31 +482,31 @@ Public Class SavePrijem
                                     End If
                                 End If
 
-                                If pSloupCelkemDph5 > -1 AndAlso (p2dData(pSloupCelkemDph5, x) <> "" And Not prepsano) Then
+                                If pSloupCelkem1Sniz > -1 AndAlso (p2dData(pSloupCelkem1Sniz, x) <> "" And Not prepsano) Then
                                     writer.WriteStartElement("typ", "price", Nothing)
-                                    writer.WriteValue(cis.DejCisloPohoda(p2dData(pSloupCelkemDph5, x)))
+                                    writer.WriteValue(cis.DejCisloPohoda(p2dData(pSloupCelkem1Sniz, x)))
                                     writer.WriteEndElement()
                                     prepsano = True
                                 End If
 
-                                If pSloupCelkemBezDph > -1 AndAlso (p2dData(pSloupCelkemBezDph, x) <> "" And Not prepsano) Then
+                                If pSloupCelkem2Sniz > -1 AndAlso (p2dData(pSloupCelkem2Sniz, x) <> "" And Not prepsano) Then
                                     writer.WriteStartElement("typ", "price", Nothing)
-                                    writer.WriteValue(cis.DejCisloPohoda(p2dData(pSloupCelkemBezDph, x)))
+                                    writer.WriteValue(cis.DejCisloPohoda(p2dData(pSloupCelkem2Sniz, x)))
                                     writer.WriteEndElement()
                                     prepsano = True
                                 End If
 
-                                If pSloupCelkemS5 > -1 AndAlso (p2dData(pSloupCelkemS5, x) <> "" And Not prepsano) Then
+                                If pSloupCelkemPlneDph > -1 AndAlso (p2dData(pSloupCelkemPlneDph, x) <> "" And Not prepsano) Then
                                     writer.WriteStartElement("typ", "price", Nothing)
-                                    writer.WriteValue(cis.DejCisloPohoda(p2dData(pSloupCelkemS5, x)))
+                                    writer.WriteValue(cis.DejCisloPohoda(p2dData(pSloupCelkemPlneDph, x)))
                                     writer.WriteEndElement()
                                     prepsano = True
                                 End If
 
-                                If pSloupCenaBezDph > -1 Then
-                                    If p2dData(pSloupCenaBezDph, x) <> "" Then
+                                If pSloupCenaZaMj > -1 Then
+                                    If p2dData(pSloupCenaZaMj, x) <> "" Then
                                         writer.WriteStartElement("typ", "unitPrice", Nothing)
-                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(pSloupCenaBezDph, x)))
+                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(pSloupCenaZaMj, x)))
                                         writer.WriteEndElement()
                                         prepsano = True
                                     End If
@@ -518,52 +518,52 @@ Public Class SavePrijem
                                 ' cells are filled, the rate comes from the last of none, low,
                                 ' third, high, which need not be the column chosen for the price
                                 ' above.
-                                Dim orgD As String = ""
+                                Dim vSazbaDph As String = ""
                                 If pSloupCelkemDph0 > -1 Then
                                     If p2dData(pSloupCelkemDph0, x) <> "" Then
-                                        orgD = "none"
+                                        vSazbaDph = "none"
                                     End If
                                 End If
 
-                                If pSloupCelkemDph5 > -1 Then
-                                    If p2dData(pSloupCelkemDph5, x) <> "" Then
-                                        orgD = "low"
+                                If pSloupCelkem1Sniz > -1 Then
+                                    If p2dData(pSloupCelkem1Sniz, x) <> "" Then
+                                        vSazbaDph = "low"
                                     End If
                                 End If
 
-                                If pSloupCelkemBezDph > -1 Then
-                                    If p2dData(pSloupCelkemBezDph, x) <> "" Then
-                                        orgD = "third"
+                                If pSloupCelkem2Sniz > -1 Then
+                                    If p2dData(pSloupCelkem2Sniz, x) <> "" Then
+                                        vSazbaDph = "third"
                                     End If
                                 End If
 
-                                If pSloupCelkemS5 > -1 Then
-                                    If p2dData(pSloupCelkemS5, x) <> "" Then
-                                        orgD = "high"
+                                If pSloupCelkemPlneDph > -1 Then
+                                    If p2dData(pSloupCelkemPlneDph, x) <> "" Then
+                                        vSazbaDph = "high"
                                     End If
                                 End If
 
                                 ' Used only when no total column gave a rate. The VAT cell is
                                 ' compared with the four labels typed in the form, the last match
                                 ' wins, and no match means no rateVAT element.
-                                If orgD = "" And pSloupDph > -1 AndAlso p2dData(pSloupDph, x) <> "" Then
-                                    If pText0 = p2dData(pSloupDph, x) Then
-                                        orgD = "none"
+                                If vSazbaDph = "" And pSloupDph > -1 AndAlso p2dData(pSloupDph, x) <> "" Then
+                                    If pKodDph0 = p2dData(pSloupDph, x) Then
+                                        vSazbaDph = "none"
                                     End If
-                                    If pText5 = p2dData(pSloupDph, x) Then
-                                        orgD = "low"
+                                    If pKodDph1Sniz = p2dData(pSloupDph, x) Then
+                                        vSazbaDph = "low"
                                     End If
-                                    If pText22 = p2dData(pSloupDph, x) Then
-                                        orgD = "third"
+                                    If pKodDph2Sniz = p2dData(pSloupDph, x) Then
+                                        vSazbaDph = "third"
                                     End If
-                                    If pTextHigh = p2dData(pSloupDph, x) Then
-                                        orgD = "high"
+                                    If pKodDphPlne = p2dData(pSloupDph, x) Then
+                                        vSazbaDph = "high"
                                     End If
                                 End If
 
-                                If orgD <> "" Then
+                                If vSazbaDph <> "" Then
                                     writer.WriteStartElement("pri", "rateVAT", Nothing)
-                                    writer.WriteValue(orgD)
+                                    writer.WriteValue(vSazbaDph)
                                     writer.WriteEndElement()
                                 End If
 
