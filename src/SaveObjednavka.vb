@@ -31,7 +31,7 @@ Public Class SaveObjednavka
 
 
             Dim pocetRadku As Integer = e.Argument.Item(6)
-            Dim polText As String = e.Argument.Item(7)
+            Dim nazevSouboru As String = e.Argument.Item(7)
             Dim kcKod As Integer = e.Argument.Item(8)
             Dim kcEan As Integer = e.Argument.Item(9)
             Dim kcNazev As Integer = e.Argument.Item(10)
@@ -92,8 +92,8 @@ Public Class SaveObjednavka
             Dim zpusSparovat As Boolean = e.Argument.Item(42)
             Dim sparovatPodleHead As Boolean = e.Argument.Item(43)
 
-            Dim sparovatSampleIni As String = e.Argument.Item(44)
-            Dim sparovatSampleRow As Integer = e.Argument.Item(45)
+            Dim vybSoubor As String = e.Argument.Item(44)
+            Dim vybOdRadek As Integer = e.Argument.Item(45)
 
             Dim textHlavicky As String = e.Argument.Item(46)
             Dim chbHead As Boolean = e.Argument.Item(47)
@@ -137,9 +137,9 @@ Public Class SaveObjednavka
 
             sloupceHlavicky.Add(vybZakInd)
 
-            Dim vybDatum As String = e.Argument.Item(57)
+            Dim vybFormatData As String = e.Argument.Item(57)
 
-            Dim vybZarok As String = e.Argument.Item(58)
+            Dim vybZaokr As String = e.Argument.Item(58)
 
             Dim kcSklad As String = e.Argument.Item(59)
 
@@ -149,7 +149,7 @@ Public Class SaveObjednavka
 
             Dim loadFile As PJK.LoadFile = New PJK.LoadFile
 
-            Dim pathZaokr As String = loadFile.GetZaokrouhleni(vybZarok)
+            Dim kodZaokr As String = loadFile.GetZaokrouhleni(vybZaokr)
 
             Dim p2dHlavicka As List(Of List(Of String)) = New List(Of List(Of String))
             If Not textHlavicky.Equals(String.Empty) Then
@@ -162,7 +162,7 @@ Public Class SaveObjednavka
             End If
 
             Dim du As PJK.DateWork = New PJK.DateWork
-            Dim vybDat As String = DateTime.Now.Year & "-" & DateTime.Now.Month.ToString("D2") & "-" & DateTime.Now.Day.ToString("D2")
+            Dim dnesniDatum As String = DateTime.Now.Year & "-" & DateTime.Now.Month.ToString("D2") & "-" & DateTime.Now.Day.ToString("D2")
             ' There is one package per header row. With headers switched off, the loop runs once
             ' (i = 0) and sends all rows as one document.
             Dim pocet As Integer = p2dHlavicka.Count - 1
@@ -174,7 +174,7 @@ Public Class SaveObjednavka
                     ' Every package goes to the same file name, for example xml\obj_vyd.xml, so
                     ' each one overwrites the last. It has to be sent below before the next
                     ' iteration starts.
-                    Using writer As Xml.XmlWriter = Xml.XmlWriter.Create(System.IO.Directory.GetCurrentDirectory & "\xml\" & polText & ".xml", setting)
+                    Using writer As Xml.XmlWriter = Xml.XmlWriter.Create(System.IO.Directory.GetCurrentDirectory & "\xml\" & nazevSouboru & ".xml", setting)
                         writer.WriteStartDocument()
                         writer.WriteStartElement("dat", "dataPack", "http://www.stormware.cz/schema/version_2/data.xsd")
                         writer.WriteAttributeString("xmlns", "typ", Nothing, "http://www.stormware.cz/schema/version_2/type.xsd")
@@ -230,13 +230,13 @@ Public Class SaveObjednavka
                         Dim tmpDatVyst As String = ""
                         If chbHead Then
                             If vybDatVyst > -1 And p2dHlavicka(i).Count > vybDatVyst Then
-                                tmpDatVyst = du.DejDatum(p2dHlavicka(i).Item(vybDatVyst), vybDatum, "-", "rmd")
+                                tmpDatVyst = du.DejDatum(p2dHlavicka(i).Item(vybDatVyst), vybFormatData, "-", "rmd")
                             End If
                         End If
                         ' If the header has no issue date, or DejDatum returns empty, today's date
                         ' is used. It is built year-month-day, with month and day as two digits.
                         If tmpDatVyst.Equals(String.Empty) Then
-                            tmpDatVyst = vybDat
+                            tmpDatVyst = dnesniDatum
                         End If
 
                         writer.WriteStartElement("ord", "date", Nothing)
@@ -245,7 +245,7 @@ Public Class SaveObjednavka
 
                         If chbHead Then
                             If vybDatDuzp > -1 AndAlso p2dHlavicka(i).Count > vybDatDuzp AndAlso Not p2dHlavicka(i).Item(vybDatDuzp).Equals(String.Empty) Then
-                                tmpDatVyst = du.DejDatum(p2dHlavicka(i).Item(vybDatDuzp), vybDatum, "-", "rmd")
+                                tmpDatVyst = du.DejDatum(p2dHlavicka(i).Item(vybDatDuzp), vybFormatData, "-", "rmd")
                                 If Not tmpDatVyst.Equals(String.Empty) Then
                                     ' The same source date becomes dateDelivery on issued orders
                                     ' and dateFrom on received orders.
@@ -263,7 +263,7 @@ Public Class SaveObjednavka
                             End If
 
                             If vybDatSplat > -1 AndAlso p2dHlavicka(i).Count > vybDatSplat AndAlso Not p2dHlavicka(i).Item(vybDatSplat).Equals(String.Empty) Then
-                                tmpDatVyst = du.DejDatum(p2dHlavicka(i).Item(vybDatSplat), vybDatum, "-", "rmd")
+                                tmpDatVyst = du.DejDatum(p2dHlavicka(i).Item(vybDatSplat), vybFormatData, "-", "rmd")
                                 If Not tmpDatVyst.Equals(String.Empty) Then
                                     ' dateTo is written only for received orders.
                                     If Not typDok = 1 Then
@@ -629,10 +629,10 @@ Public Class SaveObjednavka
 
                         ' A rounding document is written only when GetZaokrouhleni returns a
                         ' non-empty value.
-                        If Not pathZaokr.Equals("") Then
+                        If Not kodZaokr.Equals("") Then
                             writer.WriteStartElement("ord", "orderSummary", Nothing)
                             writer.WriteStartElement("ord", "roundingDocument", Nothing)
-                            writer.WriteValue(pathZaokr)
+                            writer.WriteValue(kodZaokr)
                             writer.WriteEndElement()
                             writer.WriteEndElement()
                         End If
@@ -649,9 +649,9 @@ Public Class SaveObjednavka
 
                     ' Called before VolejPohodu for each package, with the database that may have
                     ' come from the company record.
-                    kontrXml.DejIni(polText, db)
+                    kontrXml.DejIni(nazevSouboru, db)
 
-                    Dim validate = kontrXml.VolejPohodu(polText, path, uz, ps, False)
+                    Dim validate = kontrXml.VolejPohodu(nazevSouboru, path, uz, ps, False)
 
                     ' After the first failure, later packages are still written and sent, but
                     ' their errors are not shown and the result stays False.
