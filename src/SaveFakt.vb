@@ -247,15 +247,15 @@ Public Class SaveFakt
             If e.Argument(22) > 0 Then
             End If
             Dim idAdresy As String = e.Argument(23)
-            Dim zakazka As String = e.Argument(24)
-            Dim uctoBanUcet As String = e.Argument(25)
-            Dim uctBanKodBan As String = e.Argument(26)
-            Dim uctoBanUcetZD As String = e.Argument(27)
-            Dim uctBanKodBanZD As String = e.Argument(28)
+            Dim firmaAdresy As String = e.Argument(24)
+            Dim mestoAdresy As String = e.Argument(25)
+            Dim pscAdresy As String = e.Argument(26)
+            Dim uliceAdresy As String = e.Argument(27)
+            Dim icoAdresy As String = e.Argument(28)
             Dim uctNarSkladStr As String = e.Argument(29)
             Dim uctNarCentrum As String = e.Argument(30)
             Dim uctNarZakazka As String = e.Argument(31)
-            Dim uctParPartner As String = e.Argument(32)
+            Dim intPoznamka As String = e.Argument(32)
             Dim pozDph As Integer = e.Argument(33)
             Dim kodDph0 As String = e.Argument(34)
             Dim kodDph1 As String = e.Argument(35)
@@ -387,7 +387,7 @@ Public Class SaveFakt
                     End If
 
                     writer.WriteStartElement("inv", "intNote", Nothing)
-                    writer.WriteValue(If(uctParPartner <> "", uctParPartner, "dordaLia import ze souboru"))
+                    writer.WriteValue(If(intPoznamka <> "", intPoznamka, "dordaLia import ze souboru"))
                     writer.WriteEndElement()
 
                     If paramSklad Then
