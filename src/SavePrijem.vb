@@ -53,10 +53,10 @@ Public Class SavePrijem
             ' Argument 24 is the number of items in the address list.
             Dim pJeAdresa As Boolean = e.Argument(24) > 0
             Dim pFirmaId As String = e.Argument(25)
-            Dim pFirmaUlice As String = e.Argument(26)
+            Dim pFirmaNazev As String = e.Argument(26)
             Dim pFirmaMesto As String = e.Argument(27)
-            Dim pFirmaStat As String = e.Argument(28)
-            Dim pFirmaPsc As String = e.Argument(29)
+            Dim pFirmaPsc As String = e.Argument(28)
+            Dim pFirmaUlice As String = e.Argument(29)
             Dim pFirmaIco As String = e.Argument(30)
 
             Dim pSklad As String = e.Argument(31)
