@@ -30,7 +30,7 @@ Public Class SaveObjednavka
             Dim ps As String = e.Argument.Item(5)
 
 
-            Dim pocetRadku As Integer = e.Argument.Item(6)
+            Dim posledniRadek As Integer = e.Argument.Item(6)
             Dim nazevSouboru As String = e.Argument.Item(7)
             Dim kcKod As Integer = e.Argument.Item(8)
             Dim kcEan As Integer = e.Argument.Item(9)
@@ -381,7 +381,7 @@ Public Class SaveObjednavka
 
                         writer.WriteStartElement("ord", "orderDetail", Nothing)
 
-                        Dim kcOd As Integer = 0
+                        Dim odRadku As Integer = 0
 
                         ' With more than one header, item rows start at the first data row whose
                         ' document-number cell matches this header's number. With a single header
@@ -389,23 +389,23 @@ Public Class SaveObjednavka
                         If Not p2dHlavicka.Count <= 1 Then
                             For k As Integer = 0 To p2dData.GetLength(1) - 1
                                 If p2dHlavicka(i).Item(vybCisFak).ToString.Equals(p2dData(vybCisFak, k).ToString) Then
-                                    kcOd = k
+                                    odRadku = k
                                     Exit For
                                 End If
                             Next
                         End If
 
 
-                        ' The trim applies only to the last package. pocetRadku is changed in
+                        ' The trim applies only to the last package. posledniRadek is changed in
                         ' place, which is harmless only because no iteration follows. Example: 50
-                        ' rows gives pocetRadku 49, and a trim of 2 leaves 47 as the last row
+                        ' rows gives posledniRadek 49, and a trim of 2 leaves 47 as the last row
                         ' used.
                         If i = pocet And vybOrezRadku > 0 Then
-                            pocetRadku = CInt(pocetRadku - vybOrezRadku)
+                            posledniRadek = posledniRadek - vybOrezRadku
                         End If
-                        ' The upper bound is inclusive, because pocetRadku holds the last row
+                        ' The upper bound is inclusive, because posledniRadek holds the last row
                         ' index, not the row count.
-                        For j As Integer = kcOd To pocetRadku
+                        For j As Integer = odRadku To posledniRadek
 
                             ' When pairing by header, the first row with a different non-empty
                             ' document number ends this document. Rows with an empty number count
