@@ -62,7 +62,7 @@ Public Class SavePrijem
             Dim pSklad As String = e.Argument(31)
             Dim pStr As String = e.Argument(32)
             Dim pZak As String = e.Argument(33)
-            Dim pCastText As String = e.Argument(34)
+            Dim pIntPoznamka As String = e.Argument(34)
             Dim pSloupDph As Integer = e.Argument(35)
             Dim pKodDph0 As String = e.Argument(36)
             Dim pKodDph1Sniz As String = e.Argument(37)
@@ -91,38 +91,38 @@ Public Class SavePrijem
             End If
 
             Dim pSpravnaDph As Boolean = CType(e.Argument(41), Boolean)
-            Dim pPouzeOdstupeno As Boolean = CType(e.Argument(42), Boolean)
-            Dim pVybFirmySoloup As String = CStr(e.Argument(43))
+            Dim pNeniCsv As Boolean = CType(e.Argument(42), Boolean)
+            Dim pVybSoubor As String = CStr(e.Argument(43))
             Dim pOd2dRadku As Integer = CInt(e.Argument(44))
             Dim pHead As String = CStr(e.Argument(45))
             Dim pPrvniRadekJakoHead As Boolean = CBool(e.Argument(46))
 
             Dim p2DHead As New List(Of Integer)
-            Dim c1 = CInt(e.Argument(47))
-            p2DHead.Add(c1)
-            Dim c2 = CInt(e.Argument(48))
-            p2DHead.Add(c2)
-            Dim c3 = CInt(e.Argument(49))
-            p2DHead.Add(c3)
-            Dim c4 = CInt(e.Argument(50))
-            p2DHead.Add(c4)
-            Dim c5 = CInt(e.Argument(51))
-            p2DHead.Add(c5)
-            Dim c6 = CInt(e.Argument(52))
-            p2DHead.Add(c6)
-            Dim c7 = CInt(e.Argument(53))
-            p2DHead.Add(c7)
-            Dim c8 = CInt(e.Argument(54))
-            p2DHead.Add(c8)
-            Dim c9 = CInt(e.Argument(55))
-            p2DHead.Add(c9)
+            Dim pSloupCisDokl = CInt(e.Argument(47))
+            p2DHead.Add(pSloupCisDokl)
+            Dim pSloupVarSym = CInt(e.Argument(48))
+            p2DHead.Add(pSloupVarSym)
+            Dim pSloupDatVys = CInt(e.Argument(49))
+            p2DHead.Add(pSloupDatVys)
+            Dim pSloupDatDuzp = CInt(e.Argument(50))
+            p2DHead.Add(pSloupDatDuzp)
+            Dim pSloupDatSplat = CInt(e.Argument(51))
+            p2DHead.Add(pSloupDatSplat)
+            Dim pSloupText = CInt(e.Argument(52))
+            p2DHead.Add(pSloupText)
+            Dim pSloupZpuUhr = CInt(e.Argument(53))
+            p2DHead.Add(pSloupZpuUhr)
+            Dim pSloupStr = CInt(e.Argument(54))
+            p2DHead.Add(pSloupStr)
+            Dim pSloupZak = CInt(e.Argument(55))
+            p2DHead.Add(pSloupZak)
 
-            Dim pDatum As String = CStr(e.Argument(56))
+            Dim pFormatDatum As String = CStr(e.Argument(56))
             Dim pZaokrDopocet As String = CStr(e.Argument(57))
 
             Dim pSloupSklCleneni As String = CStr(e.Argument(58))
 
-            Dim pRadSIco As Integer = CType(e.Argument(59), Integer)
+            Dim pSloupIco As Integer = CType(e.Argument(59), Integer)
 
             Dim pVynechRowBezKodu As Boolean = CType(e.Argument(60), Boolean)
 
@@ -140,8 +140,8 @@ Public Class SavePrijem
 
             ' When rows are split into documents, the headers come from the data through
             ' GetHeadXml and replace any header built from pHead.
-            If pPouzeOdstupeno Then
-                p2DHeadNazvy = sldo.GetHeadXml(p2dData, p2DHead, c1)
+            If pNeniCsv Then
+                p2DHeadNazvy = sldo.GetHeadXml(p2dData, p2DHead, pSloupCisDokl)
             End If
 
 
@@ -198,10 +198,10 @@ Public Class SavePrijem
 
                         'date
                         Dim vDatum = ""
-                        ' The date comes from header column c3, converted by DejDatum with the
+                        ' The date comes from header column pSloupDatVys, converted by DejDatum with the
                         ' format typed in the form. An empty result falls back to today.
-                        If pPrvniRadekJakoHead AndAlso (c3 > -1 And p2DHeadNazvy(i).Count > c3) Then
-                            vDatum = dw.DejDatum(p2DHeadNazvy(i)(c3), pDatum, "-", "rmd")
+                        If pPrvniRadekJakoHead AndAlso (pSloupDatVys > -1 And p2DHeadNazvy(i).Count > pSloupDatVys) Then
+                            vDatum = dw.DejDatum(p2DHeadNazvy(i)(pSloupDatVys), pFormatDatum, "-", "rmd")
                         End If
 
                         If vDatum.Equals(String.Empty) Then
@@ -214,8 +214,8 @@ Public Class SavePrijem
 
                         'popis
                         Dim vText = String.Empty
-                        If pPrvniRadekJakoHead AndAlso (c6 > -1 And p2DHeadNazvy(i).Count > c6) Then
-                            vText = p2DHeadNazvy(i).Item(c6)
+                        If pPrvniRadekJakoHead AndAlso (pSloupText > -1 And p2DHeadNazvy(i).Count > pSloupText) Then
+                            vText = p2DHeadNazvy(i).Item(pSloupText)
                         End If
 
                         If vText.Equals(String.Empty) Then
@@ -228,14 +228,14 @@ Public Class SavePrijem
 
                         'partner
                         Dim pPrisloIco = CStr(True)
-                        If pPrvniRadekJakoHead AndAlso (pRadSIco > -1 And p2DHeadNazvy(i).Count > pRadSIco) Then
+                        If pPrvniRadekJakoHead AndAlso (pSloupIco > -1 And p2DHeadNazvy(i).Count > pSloupIco) Then
                             writer.WriteStartElement("pri", "partnerIdentity", Nothing)
 
                             writer.WriteStartElement("typ", "address", Nothing)
                             writer.WriteAttributeString("linkToAddress", "true")
 
                             writer.WriteStartElement("typ", "ico", Nothing)
-                            writer.WriteValue(p2DHeadNazvy(i).Item(pRadSIco))
+                            writer.WriteValue(p2DHeadNazvy(i).Item(pSloupIco))
                             writer.WriteEndElement()
 
                             writer.WriteEndElement()
@@ -262,11 +262,11 @@ Public Class SavePrijem
                             pCodeZak = pZak
                         End If
 
-                        If pPrvniRadekJakoHead AndAlso (c9 > -1 And p2DHeadNazvy(i).Count > c9) Then
-                            ' A header cell in column c9 replaces the contract chosen in the form
+                        If pPrvniRadekJakoHead AndAlso (pSloupZak > -1 And p2DHeadNazvy(i).Count > pSloupZak) Then
+                            ' A header cell in column pSloupZak replaces the contract chosen in the form
                             ' even when the cell is empty. In that case no contract element is
                             ' written.
-                            pCodeZak = p2DHeadNazvy(i).Item(c9)
+                            pCodeZak = p2DHeadNazvy(i).Item(pSloupZak)
                         End If
 
                         If pCodeZak <> "" Then
@@ -286,10 +286,10 @@ Public Class SavePrijem
                             pCodeStr = pStr
                         End If
 
-                        If pPrvniRadekJakoHead AndAlso (c8 > -1 And p2DHeadNazvy(i).Count > c8) Then
-                            ' Same rule for the centre: the header cell in column c8 wins over the
+                        If pPrvniRadekJakoHead AndAlso (pSloupStr > -1 And p2DHeadNazvy(i).Count > pSloupStr) Then
+                            ' Same rule for the centre: the header cell in column pSloupStr wins over the
                             ' form value, including an empty cell.
-                            pCodeStr = p2DHeadNazvy(i).Item(c8)
+                            pCodeStr = p2DHeadNazvy(i).Item(pSloupStr)
                         End If
 
                         If pCodeStr <> "" Then
@@ -302,9 +302,9 @@ Public Class SavePrijem
                             writer.WriteEndElement()
                         End If
 
-                        If pCastText <> "" Then
+                        If pIntPoznamka <> "" Then
                             writer.WriteStartElement("pri", "intNote", Nothing)
-                            writer.WriteValue(pCastText)
+                            writer.WriteValue(pIntPoznamka)
                             writer.WriteEndElement()
                         Else
                             writer.WriteStartElement("pri", "intNote", Nothing)
@@ -322,9 +322,9 @@ Public Class SavePrijem
                         If p2DHeadNazvy.Count > 1 Then
                             For y = 0 To p2dData.GetLength(1) - 1
                                 ' The data array is indexed (column, row). With more than one
-                                ' header, the document starts at the first row whose column c1
+                                ' header, the document starts at the first row whose column pSloupCisDokl
                                 ' matches this header's key. Otherwise it starts at row 0.
-                                If p2DHeadNazvy(i).Item(c1).ToString.Equals(p2dData(c1, y).ToString) Then
+                                If p2DHeadNazvy(i).Item(pSloupCisDokl).ToString.Equals(p2dData(pSloupCisDokl, y).ToString) Then
 
                                     poc0 = y
                                     Exit For
@@ -345,7 +345,7 @@ Public Class SavePrijem
                             ' the document ends at the first row whose key is non-empty and
                             ' different from this header's key. Rows with an empty key stay in the
                             ' current document.
-                            If (pPrvniRadekJakoHead And pPouzeOdstupeno) AndAlso c1 > -1 AndAlso Not (p2dData(c1, x).Equals(String.Empty) Or p2DHeadNazvy(i).Item(c1).ToString.Equals(p2dData(c1, x).ToString)) Then
+                            If (pPrvniRadekJakoHead And pNeniCsv) AndAlso pSloupCisDokl > -1 AndAlso Not (p2dData(pSloupCisDokl, x).Equals(String.Empty) Or p2DHeadNazvy(i).Item(pSloupCisDokl).ToString.Equals(p2dData(pSloupCisDokl, x).ToString)) Then
                                 Exit For
                             End If
 
