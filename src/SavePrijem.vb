@@ -227,7 +227,7 @@ Public Class SavePrijem
                         writer.WriteEndElement()
 
                         'partner
-                        Dim pPrisloIco = CStr(True)
+                        Dim pChybiIco = True
                         If pPrvniRadekJakoHead AndAlso (pSloupIco > -1 And p2DHeadNazvy(i).Count > pSloupIco) Then
                             writer.WriteStartElement("pri", "partnerIdentity", Nothing)
 
@@ -241,10 +241,10 @@ Public Class SavePrijem
                             writer.WriteEndElement()
 
                             writer.WriteEndElement()
-                            pPrisloIco = CStr(False)
+                            pChybiIco = False
                         End If
 
-                        If pFirmaId <> "" And CBool(pPrisloIco) Then
+                        If pFirmaId <> "" And pChybiIco Then
                             writer.WriteStartElement("pri", "partnerIdentity", Nothing)
 
                             writer.WriteStartElement("typ", "id", Nothing)
