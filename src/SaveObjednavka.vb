@@ -37,12 +37,12 @@ Public Class SaveObjednavka
             Dim kcNazev As Integer = e.Argument.Item(10)
             Dim kcMnoz As Integer = e.Argument.Item(11)
             Dim kcMj As Integer = e.Argument.Item(12)
-            Dim kcDPH2 As Integer = e.Argument.Item(13)
+            Dim kcCelkem2 As Integer = e.Argument.Item(13)
             Dim kcCena As Integer = e.Argument.Item(14)
             Dim chbVynechBezMn As Boolean = e.Argument.Item(15)
-            Dim kcDPH0 As String = e.Argument.Item(17)
-            Dim kcDPH1 As String = e.Argument.Item(18)
-            Dim kcDPHHigh As String = e.Argument.Item(19)
+            Dim kcCelkem0 As String = e.Argument.Item(17)
+            Dim kcCelkem1 As String = e.Argument.Item(18)
+            Dim kcCelkemHigh As String = e.Argument.Item(19)
             Dim vybOrezRadku As String = e.Argument.Item(20)
             Dim kcDokl As Integer = e.Argument.Item(21)
 
@@ -526,31 +526,31 @@ Public Class SaveObjednavka
                                 ' can carry several.
                                 writer.WriteStartElement("ord", "homeCurrency", Nothing)
 
-                                If kcDPH0 > -1 Then
-                                    If Not p2dData(kcDPH0, j) = "" Then
+                                If kcCelkem0 > -1 Then
+                                    If Not p2dData(kcCelkem0, j) = "" Then
                                         writer.WriteStartElement("typ", "price", Nothing)
-                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(kcDPH0, j)))
+                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(kcCelkem0, j)))
                                         writer.WriteEndElement()
                                     End If
                                 End If
-                                If kcDPH1 > -1 Then
-                                    If Not p2dData(kcDPH1, j) = "" Then
+                                If kcCelkem1 > -1 Then
+                                    If Not p2dData(kcCelkem1, j) = "" Then
                                         writer.WriteStartElement("typ", "price", Nothing)
-                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(kcDPH1, j)))
+                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(kcCelkem1, j)))
                                         writer.WriteEndElement()
                                     End If
                                 End If
-                                If kcDPH2 > -1 Then
-                                    If Not p2dData(kcDPH2, j) = "" Then
+                                If kcCelkem2 > -1 Then
+                                    If Not p2dData(kcCelkem2, j) = "" Then
                                         writer.WriteStartElement("typ", "price", Nothing)
-                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(kcDPH2, j)))
+                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(kcCelkem2, j)))
                                         writer.WriteEndElement()
                                     End If
                                 End If
-                                If kcDPHHigh > -1 Then
-                                    If Not p2dData(kcDPHHigh, j) = "" Then
+                                If kcCelkemHigh > -1 Then
+                                    If Not p2dData(kcCelkemHigh, j) = "" Then
                                         writer.WriteStartElement("typ", "price", Nothing)
-                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(kcDPHHigh, j)))
+                                        writer.WriteValue(cis.DejCisloPohoda(p2dData(kcCelkemHigh, j)))
                                         writer.WriteEndElement()
                                     End If
                                 End If
@@ -572,23 +572,23 @@ Public Class SaveObjednavka
                                 ' The checks run in order none, low, third, high, and a later
                                 ' match overwrites an earlier one. A row with several price
                                 ' columns filled gets the last one, with high taking precedence.
-                                If kcDPH0 > -1 Then
-                                    If Not p2dData(kcDPH0, j) = "" Then
+                                If kcCelkem0 > -1 Then
+                                    If Not p2dData(kcCelkem0, j) = "" Then
                                         polDph = "none"
                                     End If
                                 End If
-                                If kcDPH1 > -1 Then
-                                    If Not p2dData(kcDPH1, j) = "" Then
+                                If kcCelkem1 > -1 Then
+                                    If Not p2dData(kcCelkem1, j) = "" Then
                                         polDph = "low"
                                     End If
                                 End If
-                                If kcDPH2 > -1 Then
-                                    If Not p2dData(kcDPH2, j) = "" Then
+                                If kcCelkem2 > -1 Then
+                                    If Not p2dData(kcCelkem2, j) = "" Then
                                         polDph = "third"
                                     End If
                                 End If
-                                If kcDPHHigh > -1 Then
-                                    If Not p2dData(kcDPHHigh, j) = "" Then
+                                If kcCelkemHigh > -1 Then
+                                    If Not p2dData(kcCelkemHigh, j) = "" Then
                                         polDph = "high"
                                     End If
                                 End If
