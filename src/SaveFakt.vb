@@ -272,11 +272,11 @@ Public Class SaveFakt
             End If
 
             Dim vstupFaktura As Boolean = e.Argument(39)
-            Dim paramCteni As Boolean = e.Argument(40)
-            Dim paramNumber As String = e.Argument(41)
-            Dim vychoziPoradDoklad As Integer = e.Argument(42)
-            Dim vychoziStr As String = e.Argument(43)
-            Dim paramSklad As Boolean = e.Argument(44)
+            Dim neniCsv As Boolean = e.Argument(40)
+            Dim vybSoubor As String = e.Argument(41)
+            Dim odRow As Integer = e.Argument(42)
+            Dim textHlavicky As String = e.Argument(43)
+            Dim hlavickaVSouboru As Boolean = e.Argument(44)
 
             ' The order follows arguments 45 to 53: 0 document number, 1 variable symbol, 2 issue
             ' date, 3 tax date, 4 due date, 5 text, 6 payment type, 7 centre, 8 contract. Each is
@@ -303,31 +303,31 @@ Public Class SaveFakt
             headItems.Add(headArray)
 
             Dim dateFormat As String = e.Argument(54)
-            Dim booHead As Boolean = e.Argument(55)
+            Dim cisDoklNeimport As Boolean = e.Argument(55)
             Dim zaokrPohoda As String = e.Argument(56)
             Dim pozSklad As String = e.Argument(57)
-            Dim pozTypDoklad As Integer = e.Argument(58)
+            Dim pozIco As Integer = e.Argument(58)
             Dim vynechBezKodu As Boolean = e.Argument(59)
 
 
             Dim fileLoad As New LoadFile()
 
-            Dim openFile As String = fileLoad.GetZaokrouhleni(zaokrPohoda)
+            Dim zaokrouhleni As String = fileLoad.GetZaokrouhleni(zaokrPohoda)
 
             'hlavička súboru
             Dim strhead As New List(Of List(Of String))
-            ' A single header comes from vychoziStr. When reading from data, GetHeadXml replaces
+            ' A single header comes from textHlavicky. When reading from data, GetHeadXml replaces
             ' it with one header per document found in DTData.
-            If Not vychoziStr.Equals(String.Empty) Then strhead.Add(fileLoad.GetHead(vychoziStr))
-            If paramCteni Then strhead = fileLoad.GetHeadXml(DTData, headItems, headItems(0))
+            If Not textHlavicky.Equals(String.Empty) Then strhead.Add(fileLoad.GetHead(textHlavicky))
+            If neniCsv Then strhead = fileLoad.GetHeadXml(DTData, headItems, headItems(0))
 
             Dim datWork As New DateWork()
             Dim errString As String = "" 'informace o chybě volání Pohody
             Dim num0 As Integer = strhead.Count - 1
-            ' Without paramSklad exactly one document is written from all rows. With paramSklad
+            ' Without hlavickaVSouboru exactly one document is written from all rows. With hlavickaVSouboru
             ' and no header rows, num0 is -1, the loop body never runs, no file is sent and the
             ' run still ends with Result True.
-            If paramSklad = False Then num0 = 0
+            If hlavickaVSouboru = False Then num0 = 0
 
             For numDoklad As Integer = 0 To num0
                 ' All documents of one run reuse this one path in the "xml" folder under the
@@ -363,10 +363,10 @@ Public Class SaveFakt
                     writer.WriteValue(GetTypeDokl(typDokl))
                     writer.WriteEndElement()
 
-                    If paramSklad Then
-                        ' originalDocument is left out when booHead is checked. The document
+                    If hlavickaVSouboru Then
+                        ' originalDocument is left out when cisDoklNeimport is checked. The document
                         ' number can still reach symVar below.
-                        If headItems(0) > -1 And strhead(numDoklad).Count > headItems(0) And booHead = False Then
+                        If headItems(0) > -1 And strhead(numDoklad).Count > headItems(0) And cisDoklNeimport = False Then
                             writer.WriteStartElement("inv", "originalDocument", Nothing)
                             writer.WriteValue(strhead(numDoklad)(headItems(0)))
                             writer.WriteEndElement()
@@ -390,7 +390,7 @@ Public Class SaveFakt
                     writer.WriteValue(If(intPoznamka <> "", intPoznamka, "dordaLia import ze souboru"))
                     writer.WriteEndElement()
 
-                    If paramSklad Then
+                    If hlavickaVSouboru Then
                         ' symVar falls back to the document number column when the variable symbol
                         ' column is unset or lies beyond this header's length.
                         If headItems(1) > -1 And strhead(numDoklad).Count > headItems(1) Then
@@ -433,7 +433,7 @@ Public Class SaveFakt
 
                     ' A contract from the header column replaces the one chosen on the form. An
                     ' empty result writes no contract element.
-                    If paramSklad Then
+                    If hlavickaVSouboru Then
                         If headItems(8) > -1 And strhead(numDoklad).Count > headItems(8) Then
                             contract = strhead(numDoklad)(headItems(8))
                         End If
@@ -455,7 +455,7 @@ Public Class SaveFakt
 
                     ' A centre from the header column replaces the one chosen on the form. An
                     ' empty result writes no centre element.
-                    If paramSklad Then
+                    If hlavickaVSouboru Then
                         If headItems(7) > -1 And strhead(numDoklad).Count > headItems(7) Then
                             centre = strhead(numDoklad)(headItems(7))
                         End If
@@ -474,13 +474,13 @@ Public Class SaveFakt
                     ' converts it back to Boolean. The address id from the form is written only
                     ' when no ICO from the header was written.
                     Dim partnerNeimport As String = True.ToString
-                    If paramSklad Then
-                        If pozTypDoklad > -1 And strhead(numDoklad).Count > pozTypDoklad Then
+                    If hlavickaVSouboru Then
+                        If pozIco > -1 And strhead(numDoklad).Count > pozIco Then
                             writer.WriteStartElement("inv", "partnerIdentity", Nothing)
                             writer.WriteStartElement("typ", "address", Nothing)
                             writer.WriteAttributeString("linkToAddress", "true")
                             writer.WriteStartElement("typ", "ico", Nothing)
-                            writer.WriteValue(strhead(numDoklad)(pozTypDoklad))
+                            writer.WriteValue(strhead(numDoklad)(pozIco))
                             writer.WriteEndElement()
                             writer.WriteEndElement()
                             writer.WriteEndElement()
@@ -522,7 +522,7 @@ Public Class SaveFakt
                         'zistenie či ide o ten istý doklad 
 
 
-                        If paramSklad And paramCteni Then
+                        If hlavickaVSouboru And neniCsv Then
                             If headItems(0) > -1 Then
                                 ' A row with an empty document number belongs to the current
                                 ' document, and the first row with another number ends it, so the
@@ -733,10 +733,10 @@ Public Class SaveFakt
 
                     ' The summary is written only when GetZaokrouhleni returns text for the
                     ' rounding chosen on the form.
-                    If Not openFile.Equals("") Then
+                    If Not zaokrouhleni.Equals("") Then
                         writer.WriteStartElement("inv", "invoiceSummary", Nothing)
                         writer.WriteStartElement("inv", "roundingDocument", Nothing)
-                        writer.WriteValue(openFile)
+                        writer.WriteValue(zaokrouhleni)
                         writer.WriteEndElement()
                         writer.WriteEndElement()
                     End If
