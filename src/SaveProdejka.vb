@@ -53,11 +53,11 @@ Public Class SaveProdejka
             Dim cisDokl As String
             Dim adrExist As Boolean
             Dim adrId As String
-            Dim adrKod As String
-            Dim adrUlice As String
-            Dim adrDalsi As String
-            Dim adrPsc As String
+            Dim adrNazev As String
             Dim adrMesto As String
+            Dim adrPsc As String
+            Dim adrUlice As String
+            Dim adrIco As String
             Dim kmenSklad As String
             Dim kmenStred As String
             Dim kmenZakForm As String
@@ -126,11 +126,11 @@ Public Class SaveProdejka
                 adrExist = True
             End If
             adrId = e.Argument(25)
-            adrKod = e.Argument(26)
-            adrUlice = e.Argument(27)
-            adrDalsi = e.Argument(28)
-            adrPsc = e.Argument(29)
-            adrMesto = e.Argument(30)
+            adrNazev = e.Argument(26)
+            adrMesto = e.Argument(27)
+            adrPsc = e.Argument(28)
+            adrUlice = e.Argument(29)
+            adrIco = e.Argument(30)
             kmenSklad = e.Argument(31)
             kmenStred = e.Argument(32)
             kmenZakForm = e.Argument(33)
