@@ -35,7 +35,7 @@ Public Class SaveProdejka
             Dim vybDB As String
             Dim uziv As String
             Dim hes As String
-            Dim cil As Integer
+            Dim posledniRadek As Integer
             Dim cilSou As String
             Dim odRowKodZbo As Integer
             Dim odRowEan As Integer
@@ -48,7 +48,7 @@ Public Class SaveProdejka
             Dim odRowCelkem0DPH As String
             Dim odRowCelkem1Sniz As String
             Dim odRowCelkemPlneDPH As String
-            Dim OdRad As String
+            Dim vynechRowKonec As String
             Dim odRowDokl As Integer
             Dim cisDokl As String
             Dim adrExist As Boolean
@@ -103,7 +103,7 @@ Public Class SaveProdejka
             vybDB = e.Argument(3)
             uziv = e.Argument(4)
             hes = e.Argument(5)
-            cil = e.Argument(6)
+            posledniRadek = e.Argument(6)
             cilSou = e.Argument(7)
             odRowKodZbo = e.Argument(8)
             odRowEan = e.Argument(9)
@@ -116,7 +116,7 @@ Public Class SaveProdejka
             odRowCelkem0DPH = e.Argument(17)
             odRowCelkem1Sniz = e.Argument(18)
             odRowCelkemPlneDPH = e.Argument(19)
-            OdRad = e.Argument(20)
+            vynechRowKonec = e.Argument(20)
             odRowDokl = e.Argument(21)
             cisDokl = e.Argument(22)
             adrExist = False
@@ -428,11 +428,11 @@ Public Class SaveProdejka
                         End If
 
                         'Pokud je to poslední cyklus tak odečist část
-                        If f = MaxRadek And OdRad > 0 Then
-                            cil = cil - OdRad
+                        If f = MaxRadek And vynechRowKonec > 0 Then
+                            posledniRadek = posledniRadek - vynechRowKonec
                         End If
 
-                        For v = radekKeZkopirovani To cil
+                        For v = radekKeZkopirovani To posledniRadek
 
                             ' In XML header mode, the receipt ends at the first row that carries a
                             ' different, non-empty document number. Rows with an empty number stay
