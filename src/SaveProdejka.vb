@@ -74,7 +74,7 @@ Public Class SaveProdejka
             Dim vybSou As String
             Dim odRowZacatek As Integer
             Dim Head As String
-            Dim IcPlusHead As Boolean
+            Dim jeHead As Boolean
 
             Dim odRowCisFak As List(Of Integer)
             Dim odRowCisFakCis As Integer
@@ -88,8 +88,8 @@ Public Class SaveProdejka
             Dim odRowCisFakZak As Integer
 
             Dim formatDatum As String
-            Dim rndDrc As String
-            Dim histCis As Boolean
+            Dim zpusZaokr As String
+            Dim cisDoklNeimport As Boolean
             Dim odRowSklad As String
             Dim odRowIco As Integer
             Dim vynechRowBezKodu As Boolean
@@ -161,7 +161,7 @@ Public Class SaveProdejka
             vybSou = e.Argument(43)
             odRowZacatek = e.Argument(44)
             Head = e.Argument(45)
-            IcPlusHead = e.Argument(46)
+            jeHead = e.Argument(46)
 
             ' GetHeadXml receives the header columns in this fixed order: number, variable symbol,
             ' issued, tax date, due date, text, payment type, centre, contract. Do not reorder
@@ -188,9 +188,9 @@ Public Class SaveProdejka
             odRowCisFak.Add(odRowCisFakZak)
 
             formatDatum = e.Argument(56)
-            rndDrc = e.Argument(57)
+            zpusZaokr = e.Argument(57)
 
-            histCis = e.Argument(58)
+            cisDoklNeimport = e.Argument(58)
 
             odRowSklad = e.Argument(59)
             odRowIco = e.Argument(60)
@@ -200,7 +200,7 @@ Public Class SaveProdejka
             Dim sw As New LoadFile
             ' The rounding setting is converted once. An empty result means no summary element is
             ' written for any receipt.
-            Dim RndDoc As String = sw.GetZaokrouhleni(rndDrc)
+            Dim RndDoc As String = sw.GetZaokrouhleni(zpusZaokr)
 
             Dim head1 As New List(Of List(Of String))
 
@@ -225,7 +225,7 @@ Public Class SaveProdejka
 
             ' Without the header option exactly one receipt (f = 0) is written. With the option on
             ' and an empty header list, MaxRadek is -1 and no receipt is written at all.
-            If IcPlusHead = False Then
+            If jeHead = False Then
                 MaxRadek = 0
             End If
 
@@ -269,11 +269,11 @@ Public Class SaveProdejka
                         writer.WriteStartElement("pro", "prodejkaHeader", Nothing)
 
                         'Číslo dokladu
-                        If IcPlusHead = True Then
+                        If jeHead = True Then
                             ' The document number from the header is requested only when the
                             ' column exists in this header row and the option that suppresses
                             ' document numbers is off.
-                            If odRowCisFakCis > -1 And head1(f).Count > odRowCisFakCis And Not histCis Then
+                            If odRowCisFakCis > -1 And head1(f).Count > odRowCisFakCis And Not cisDoklNeimport Then
                                 writer.WriteStartElement("pro", "number", Nothing)
                                 writer.WriteStartElement("typ", "numberRequested", Nothing)
                                 writer.WriteValue(head1(f)(odRowCisFakCis))
@@ -284,7 +284,7 @@ Public Class SaveProdejka
 
                         'Vystaveno
                         Dim datumTVal As String = ""
-                        If IcPlusHead = True Then
+                        If jeHead = True Then
                             If odRowCisFakVyst > -1 And head1(f).Count > odRowCisFakVyst Then
                                 ' DejDatum converts the cell using the configured date format. An
                                 ' empty result falls back to today's date below.
@@ -301,7 +301,7 @@ Public Class SaveProdejka
 
                         'Text (zde Text = Název)
                         Dim textVal As String = String.Empty
-                        If IcPlusHead = True Then
+                        If jeHead = True Then
                             If odRowCisFakTxt > -1 And head1(f).Count > odRowCisFakTxt Then
                                 textVal = head1(f)(odRowCisFakTxt)
                             End If
@@ -317,7 +317,7 @@ Public Class SaveProdejka
 
 
                         'Forma úhrady
-                        If IcPlusHead AndAlso (odRowCisFakZpuU > -1 And head1(f).Count > odRowCisFakZpuU) Then
+                        If jeHead AndAlso (odRowCisFakZpuU > -1 And head1(f).Count > odRowCisFakZpuU) Then
                             writer.WriteStartElement("pro", "paymentType", Nothing)
                             writer.WriteStartElement("typ", "ids", Nothing)
                             writer.WriteValue(head1(f)(odRowCisFakZpuU))
@@ -326,7 +326,7 @@ Public Class SaveProdejka
                         End If
 
                         Dim pridatZakaznika As String = True
-                        If IcPlusHead = True Then
+                        If jeHead = True Then
                             'Partner
                             If odRowIco > -1 And head1(f).Count > odRowIco Then
                                 Dim partnerIco As String = head1(f)(odRowIco)
@@ -363,7 +363,7 @@ Public Class SaveProdejka
                         End If
 
                         'Načtení z Xml (načítá se první řádka u která se opakuje identifikátor)
-                        If IcPlusHead = True Then
+                        If jeHead = True Then
                             If odRowCisFakZak > -1 And head1(f).Count > odRowCisFakZak Then
                                 kmenZak = head1(f)(odRowCisFakZak)
                             End If
@@ -384,7 +384,7 @@ Public Class SaveProdejka
                         End If
 
                         'Načtení z Xml (načítá se první řádka u která se opakuje identifikátor)
-                        If IcPlusHead = True Then
+                        If jeHead = True Then
                             If odRowCisFakStr > -1 And head1(f).Count > odRowCisFakStr Then
                                 kmenStr = head1(f)(odRowCisFakStr)
                             End If
@@ -437,7 +437,7 @@ Public Class SaveProdejka
                             ' In XML header mode, the receipt ends at the first row that carries a
                             ' different, non-empty document number. Rows with an empty number stay
                             ' with the current receipt.
-                            If IcPlusHead And Xml Then
+                            If jeHead And Xml Then
                                 If odRowCisFakCis > -1 Then
                                     If Not (vData(odRowCisFakCis, v).Equals(String.Empty) Or head1(f)(odRowCisFakCis).ToString.Equals(vData(odRowCisFakCis, v).ToString)) Then
                                         Exit For
