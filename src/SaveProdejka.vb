@@ -76,22 +76,22 @@ Public Class SaveProdejka
             Dim Head As String
             Dim jeHead As Boolean
 
-            Dim odRowCisFak As List(Of Integer)
-            Dim odRowCisFakCis As Integer
-            Dim odRowCisFakVS As Integer
-            Dim odRowCisFakVyst As Integer
-            Dim odRowCisFakDuzp As Integer
-            Dim odRowCisFakSpl As Integer
-            Dim odRowCisFakTxt As Integer
-            Dim odRowCisFakZpuU As Integer
-            Dim odRowCisFakStr As Integer
-            Dim odRowCisFakZak As Integer
+            Dim sloupyHead As List(Of Integer)
+            Dim sloupCislo As Integer
+            Dim sloupVarSym As Integer
+            Dim sloupDatVys As Integer
+            Dim sloupDatDuzp As Integer
+            Dim sloupDatSplat As Integer
+            Dim sloupText As Integer
+            Dim sloupZpuUhr As Integer
+            Dim sloupStr As Integer
+            Dim sloupZak As Integer
 
             Dim formatDatum As String
             Dim zpusZaokr As String
             Dim cisDoklNeimport As Boolean
             Dim odRowSklad As String
-            Dim odRowIco As Integer
+            Dim sloupIco As Integer
             Dim vynechRowBezKodu As Boolean
 
 
@@ -166,26 +166,26 @@ Public Class SaveProdejka
             ' GetHeadXml receives the header columns in this fixed order: number, variable symbol,
             ' issued, tax date, due date, text, payment type, centre, contract. Do not reorder
             ' these Add calls.
-            odRowCisFak = New List(Of Integer)
+            sloupyHead = New List(Of Integer)
 
-            odRowCisFakCis = e.Argument(47)
-            odRowCisFak.Add(odRowCisFakCis)
-            odRowCisFakVS = e.Argument(48)
-            odRowCisFak.Add(odRowCisFakVS)
-            odRowCisFakVyst = e.Argument(49)
-            odRowCisFak.Add(odRowCisFakVyst)
-            odRowCisFakDuzp = e.Argument(50)
-            odRowCisFak.Add(odRowCisFakDuzp)
-            odRowCisFakSpl = e.Argument(51)
-            odRowCisFak.Add(odRowCisFakSpl)
-            odRowCisFakTxt = e.Argument(52)
-            odRowCisFak.Add(odRowCisFakTxt)
-            odRowCisFakZpuU = e.Argument(53)
-            odRowCisFak.Add(odRowCisFakZpuU)
-            odRowCisFakStr = e.Argument(54)
-            odRowCisFak.Add(odRowCisFakStr)
-            odRowCisFakZak = e.Argument(55)
-            odRowCisFak.Add(odRowCisFakZak)
+            sloupCislo = e.Argument(47)
+            sloupyHead.Add(sloupCislo)
+            sloupVarSym = e.Argument(48)
+            sloupyHead.Add(sloupVarSym)
+            sloupDatVys = e.Argument(49)
+            sloupyHead.Add(sloupDatVys)
+            sloupDatDuzp = e.Argument(50)
+            sloupyHead.Add(sloupDatDuzp)
+            sloupDatSplat = e.Argument(51)
+            sloupyHead.Add(sloupDatSplat)
+            sloupText = e.Argument(52)
+            sloupyHead.Add(sloupText)
+            sloupZpuUhr = e.Argument(53)
+            sloupyHead.Add(sloupZpuUhr)
+            sloupStr = e.Argument(54)
+            sloupyHead.Add(sloupStr)
+            sloupZak = e.Argument(55)
+            sloupyHead.Add(sloupZak)
 
             formatDatum = e.Argument(56)
             zpusZaokr = e.Argument(57)
@@ -193,7 +193,7 @@ Public Class SaveProdejka
             cisDoklNeimport = e.Argument(58)
 
             odRowSklad = e.Argument(59)
-            odRowIco = e.Argument(60)
+            sloupIco = e.Argument(60)
             vynechRowBezKodu = e.Argument(61)
 
 
@@ -211,7 +211,7 @@ Public Class SaveProdejka
             ' In XML mode the header list is replaced entirely, so any header parsed from Head
             ' above is dropped.
             If Xml Then
-                head1 = sw.GetHeadXml(vData, odRowCisFak, odRowCisFakCis)
+                head1 = sw.GetHeadXml(vData, sloupyHead, sloupCislo)
             End If
 
             Dim sml As New DateWork
@@ -273,10 +273,10 @@ Public Class SaveProdejka
                             ' The document number from the header is requested only when the
                             ' column exists in this header row and the option that suppresses
                             ' document numbers is off.
-                            If odRowCisFakCis > -1 And head1(f).Count > odRowCisFakCis And Not cisDoklNeimport Then
+                            If sloupCislo > -1 And head1(f).Count > sloupCislo And Not cisDoklNeimport Then
                                 writer.WriteStartElement("pro", "number", Nothing)
                                 writer.WriteStartElement("typ", "numberRequested", Nothing)
-                                writer.WriteValue(head1(f)(odRowCisFakCis))
+                                writer.WriteValue(head1(f)(sloupCislo))
                                 writer.WriteEndElement()
                                 writer.WriteEndElement()
                             End If
@@ -285,10 +285,10 @@ Public Class SaveProdejka
                         'Vystaveno
                         Dim datumTVal As String = ""
                         If jeHead = True Then
-                            If odRowCisFakVyst > -1 And head1(f).Count > odRowCisFakVyst Then
+                            If sloupDatVys > -1 And head1(f).Count > sloupDatVys Then
                                 ' DejDatum converts the cell using the configured date format. An
                                 ' empty result falls back to today's date below.
-                                datumTVal = sml.DejDatum(head1(f)(odRowCisFakVyst), formatDatum, "-", "rmd")
+                                datumTVal = sml.DejDatum(head1(f)(sloupDatVys), formatDatum, "-", "rmd")
                             End If
                         End If
                         If datumTVal.Equals(String.Empty) Then
@@ -302,8 +302,8 @@ Public Class SaveProdejka
                         'Text (zde Text = Název)
                         Dim textVal As String = String.Empty
                         If jeHead = True Then
-                            If odRowCisFakTxt > -1 And head1(f).Count > odRowCisFakTxt Then
-                                textVal = head1(f)(odRowCisFakTxt)
+                            If sloupText > -1 And head1(f).Count > sloupText Then
+                                textVal = head1(f)(sloupText)
                             End If
                         End If
 
@@ -317,10 +317,10 @@ Public Class SaveProdejka
 
 
                         'Forma úhrady
-                        If jeHead AndAlso (odRowCisFakZpuU > -1 And head1(f).Count > odRowCisFakZpuU) Then
+                        If jeHead AndAlso (sloupZpuUhr > -1 And head1(f).Count > sloupZpuUhr) Then
                             writer.WriteStartElement("pro", "paymentType", Nothing)
                             writer.WriteStartElement("typ", "ids", Nothing)
-                            writer.WriteValue(head1(f)(odRowCisFakZpuU))
+                            writer.WriteValue(head1(f)(sloupZpuUhr))
                             writer.WriteEndElement()
                             writer.WriteEndElement()
                         End If
@@ -328,8 +328,8 @@ Public Class SaveProdejka
                         Dim pridatZakaznika As String = True
                         If jeHead = True Then
                             'Partner
-                            If odRowIco > -1 And head1(f).Count > odRowIco Then
-                                Dim partnerIco As String = head1(f)(odRowIco)
+                            If sloupIco > -1 And head1(f).Count > sloupIco Then
+                                Dim partnerIco As String = head1(f)(sloupIco)
 
                                 writer.WriteStartElement("pro", "partnerIdentity", Nothing)
 
@@ -364,8 +364,8 @@ Public Class SaveProdejka
 
                         'Načtení z Xml (načítá se první řádka u která se opakuje identifikátor)
                         If jeHead = True Then
-                            If odRowCisFakZak > -1 And head1(f).Count > odRowCisFakZak Then
-                                kmenZak = head1(f)(odRowCisFakZak)
+                            If sloupZak > -1 And head1(f).Count > sloupZak Then
+                                kmenZak = head1(f)(sloupZak)
                             End If
                         End If
 
@@ -385,8 +385,8 @@ Public Class SaveProdejka
 
                         'Načtení z Xml (načítá se první řádka u která se opakuje identifikátor)
                         If jeHead = True Then
-                            If odRowCisFakStr > -1 And head1(f).Count > odRowCisFakStr Then
-                                kmenStr = head1(f)(odRowCisFakStr)
+                            If sloupStr > -1 And head1(f).Count > sloupStr Then
+                                kmenStr = head1(f)(sloupStr)
                             End If
                         End If
 
@@ -420,7 +420,7 @@ Public Class SaveProdejka
                         Dim radekKeZkopirovani As Integer = 0
                         If head1.Count > 1 Then
                             For row = 0 To vData.GetLength(1) - 1
-                                If head1(f)(odRowCisFakCis).ToString.Equals(vData(odRowCisFakCis, row).ToString) Then
+                                If head1(f)(sloupCislo).ToString.Equals(vData(sloupCislo, row).ToString) Then
                                     radekKeZkopirovani = row
                                     Exit For
                                 End If
@@ -438,8 +438,8 @@ Public Class SaveProdejka
                             ' different, non-empty document number. Rows with an empty number stay
                             ' with the current receipt.
                             If jeHead And Xml Then
-                                If odRowCisFakCis > -1 Then
-                                    If Not (vData(odRowCisFakCis, v).Equals(String.Empty) Or head1(f)(odRowCisFakCis).ToString.Equals(vData(odRowCisFakCis, v).ToString)) Then
+                                If sloupCislo > -1 Then
+                                    If Not (vData(sloupCislo, v).Equals(String.Empty) Or head1(f)(sloupCislo).ToString.Equals(vData(sloupCislo, v).ToString)) Then
                                         Exit For
                                     End If
                                 End If
