@@ -202,16 +202,16 @@ Public Class SaveProdejka
             ' written for any receipt.
             Dim RndDoc As String = sw.GetZaokrouhleni(zpusZaokr)
 
-            Dim head1 As New List(Of List(Of String))
+            Dim hlavicky As New List(Of List(Of String))
 
             If Not Head.Equals(String.Empty) Then
-                head1.Add(sw.GetHead(Head))
+                hlavicky.Add(sw.GetHead(Head))
             End If
 
             ' In XML mode the header list is replaced entirely, so any header parsed from Head
             ' above is dropped.
             If Xml Then
-                head1 = sw.GetHeadXml(vData, sloupyHead, sloupCislo)
+                hlavicky = sw.GetHeadXml(vData, sloupyHead, sloupCislo)
             End If
 
             Dim sml As New DateWork
@@ -221,7 +221,7 @@ Public Class SaveProdejka
             Dim zaklDatumDokl As String = Date.Now.Year & "-" & Date.Now.Month.ToString("D2") & "-" & Date.Now.Day.ToString("D2")
 
             'Nastavení max. řádku jenž se má zpracovat
-            Dim MaxRadek As Integer = head1.Count - 1
+            Dim MaxRadek As Integer = hlavicky.Count - 1
 
             ' Without the header option exactly one receipt (f = 0) is written. With the option on
             ' and an empty header list, MaxRadek is -1 and no receipt is written at all.
@@ -273,10 +273,10 @@ Public Class SaveProdejka
                             ' The document number from the header is requested only when the
                             ' column exists in this header row and the option that suppresses
                             ' document numbers is off.
-                            If sloupCislo > -1 And head1(f).Count > sloupCislo And Not cisDoklNeimport Then
+                            If sloupCislo > -1 And hlavicky(f).Count > sloupCislo And Not cisDoklNeimport Then
                                 writer.WriteStartElement("pro", "number", Nothing)
                                 writer.WriteStartElement("typ", "numberRequested", Nothing)
-                                writer.WriteValue(head1(f)(sloupCislo))
+                                writer.WriteValue(hlavicky(f)(sloupCislo))
                                 writer.WriteEndElement()
                                 writer.WriteEndElement()
                             End If
@@ -285,10 +285,10 @@ Public Class SaveProdejka
                         'Vystaveno
                         Dim datumTVal As String = ""
                         If jeHead = True Then
-                            If sloupDatVys > -1 And head1(f).Count > sloupDatVys Then
+                            If sloupDatVys > -1 And hlavicky(f).Count > sloupDatVys Then
                                 ' DejDatum converts the cell using the configured date format. An
                                 ' empty result falls back to today's date below.
-                                datumTVal = sml.DejDatum(head1(f)(sloupDatVys), formatDatum, "-", "rmd")
+                                datumTVal = sml.DejDatum(hlavicky(f)(sloupDatVys), formatDatum, "-", "rmd")
                             End If
                         End If
                         If datumTVal.Equals(String.Empty) Then
@@ -302,8 +302,8 @@ Public Class SaveProdejka
                         'Text (zde Text = Název)
                         Dim textVal As String = String.Empty
                         If jeHead = True Then
-                            If sloupText > -1 And head1(f).Count > sloupText Then
-                                textVal = head1(f)(sloupText)
+                            If sloupText > -1 And hlavicky(f).Count > sloupText Then
+                                textVal = hlavicky(f)(sloupText)
                             End If
                         End If
 
@@ -317,10 +317,10 @@ Public Class SaveProdejka
 
 
                         'Forma úhrady
-                        If jeHead AndAlso (sloupZpuUhr > -1 And head1(f).Count > sloupZpuUhr) Then
+                        If jeHead AndAlso (sloupZpuUhr > -1 And hlavicky(f).Count > sloupZpuUhr) Then
                             writer.WriteStartElement("pro", "paymentType", Nothing)
                             writer.WriteStartElement("typ", "ids", Nothing)
-                            writer.WriteValue(head1(f)(sloupZpuUhr))
+                            writer.WriteValue(hlavicky(f)(sloupZpuUhr))
                             writer.WriteEndElement()
                             writer.WriteEndElement()
                         End If
@@ -328,8 +328,8 @@ Public Class SaveProdejka
                         Dim pridatZakaznika As String = True
                         If jeHead = True Then
                             'Partner
-                            If sloupIco > -1 And head1(f).Count > sloupIco Then
-                                Dim partnerIco As String = head1(f)(sloupIco)
+                            If sloupIco > -1 And hlavicky(f).Count > sloupIco Then
+                                Dim partnerIco As String = hlavicky(f)(sloupIco)
 
                                 writer.WriteStartElement("pro", "partnerIdentity", Nothing)
 
@@ -364,8 +364,8 @@ Public Class SaveProdejka
 
                         'Načtení z Xml (načítá se první řádka u která se opakuje identifikátor)
                         If jeHead = True Then
-                            If sloupZak > -1 And head1(f).Count > sloupZak Then
-                                kmenZak = head1(f)(sloupZak)
+                            If sloupZak > -1 And hlavicky(f).Count > sloupZak Then
+                                kmenZak = hlavicky(f)(sloupZak)
                             End If
                         End If
 
@@ -385,8 +385,8 @@ Public Class SaveProdejka
 
                         'Načtení z Xml (načítá se první řádka u která se opakuje identifikátor)
                         If jeHead = True Then
-                            If sloupStr > -1 And head1(f).Count > sloupStr Then
-                                kmenStr = head1(f)(sloupStr)
+                            If sloupStr > -1 And hlavicky(f).Count > sloupStr Then
+                                kmenStr = hlavicky(f)(sloupStr)
                             End If
                         End If
 
@@ -418,9 +418,9 @@ Public Class SaveProdejka
                         ' document-number cell equals this header's number. Otherwise they start
                         ' at row 0.
                         Dim radekKeZkopirovani As Integer = 0
-                        If head1.Count > 1 Then
+                        If hlavicky.Count > 1 Then
                             For row = 0 To vData.GetLength(1) - 1
-                                If head1(f)(sloupCislo).ToString.Equals(vData(sloupCislo, row).ToString) Then
+                                If hlavicky(f)(sloupCislo).ToString.Equals(vData(sloupCislo, row).ToString) Then
                                     radekKeZkopirovani = row
                                     Exit For
                                 End If
@@ -439,7 +439,7 @@ Public Class SaveProdejka
                             ' with the current receipt.
                             If jeHead And Xml Then
                                 If sloupCislo > -1 Then
-                                    If Not (vData(sloupCislo, v).Equals(String.Empty) Or head1(f)(sloupCislo).ToString.Equals(vData(sloupCislo, v).ToString)) Then
+                                    If Not (vData(sloupCislo, v).Equals(String.Empty) Or hlavicky(f)(sloupCislo).ToString.Equals(vData(sloupCislo, v).ToString)) Then
                                         Exit For
                                     End If
                                 End If
