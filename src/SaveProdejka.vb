@@ -70,7 +70,7 @@ Public Class SaveProdejka
             Dim firma As String
             Dim firmaPole() As String
             Dim RidVypol As Boolean
-            Dim Xml As Boolean
+            Dim neniCsv As Boolean
             Dim vybSou As String
             Dim odRowZacatek As Integer
             Dim Head As String
@@ -157,7 +157,7 @@ Public Class SaveProdejka
             End If
 
             RidVypol = e.Argument(41)
-            Xml = e.Argument(42)
+            neniCsv = e.Argument(42)
             vybSou = e.Argument(43)
             odRowZacatek = e.Argument(44)
             Head = e.Argument(45)
@@ -210,7 +210,7 @@ Public Class SaveProdejka
 
             ' In XML mode the header list is replaced entirely, so any header parsed from Head
             ' above is dropped.
-            If Xml Then
+            If neniCsv Then
                 hlavicky = sw.GetHeadXml(vData, sloupyHead, sloupCislo)
             End If
 
@@ -437,7 +437,7 @@ Public Class SaveProdejka
                             ' In XML header mode, the receipt ends at the first row that carries a
                             ' different, non-empty document number. Rows with an empty number stay
                             ' with the current receipt.
-                            If jeHead And Xml Then
+                            If jeHead And neniCsv Then
                                 If sloupCislo > -1 Then
                                     If Not (vData(sloupCislo, v).Equals(String.Empty) Or hlavicky(f)(sloupCislo).ToString.Equals(vData(sloupCislo, v).ToString)) Then
                                         Exit For
