@@ -84,24 +84,24 @@ Public Class SaveVydej
 
             ' These indexes mirror the slots filled in SaveDokl. The column indexes declared As
             ' String are converted back with CDbl or numeric comparison before use.
-            Dim data As Object = e.Argument(0), pathFile As String = e.Argument(1), dicZak As String = e.Argument(2), dotazDB As String = e.Argument(3),
+            Dim data As Object = e.Argument(0), pathFile As String = e.Argument(1), icFirm As String = e.Argument(2), dotazDB As String = e.Argument(3),
             dotazJmeno As String = e.Argument(4), dotazHeslo As String = e.Argument(5), maxRadku As Integer = e.Argument(6), typ As String = e.Argument(7),
             kodZasRow As Integer = e.Argument(8), eanZasRow As Integer = e.Argument(9), nazZasRow As Integer = e.Argument(10),
-            mnozStavRow As Integer = e.Argument(11), mjRow As Integer = e.Argument(12), celkemRow As Integer = e.Argument(13),
-            jcRow As Integer = e.Argument(14), cenaBezDPHLekRowBool As Boolean = e.Argument(15), cenaBezDPHRow As String = e.Argument(17),
-            cenaSnizRow As String = e.Argument(18), cenaVSRow As String = e.Argument(19), uzavezeniDokl As String = e.Argument(20),
-            celkemRowDokl As Integer = e.Argument(21), cisFakTxt As String = e.Argument(22), poc As Boolean = e.Argument(24) > 0,
+            mnozStavRow As Integer = e.Argument(11), mjRow As Integer = e.Argument(12), cenaSniz2Row As Integer = e.Argument(13),
+            jcRow As Integer = e.Argument(14), vynechRowBezMn As Boolean = e.Argument(15), cenaBezDPHRow As String = e.Argument(17),
+            cenaSnizRow As String = e.Argument(18), cenaVSRow As String = e.Argument(19), orezRadku As String = e.Argument(20),
+            doklRow As Integer = e.Argument(21), doklTxt As String = e.Argument(22), jsouAdresy As Boolean = e.Argument(24) > 0,
             adresa As String = e.Argument(25), ulice As String = e.Argument(26), cisPop As String = e.Argument(27),
             Psc As String = e.Argument(28), Druh As String = e.Argument(29), nazev As String = e.Argument(30), sklad As String = e.Argument(31),
             stred As String = e.Argument(32), zakUkol As String = e.Argument(33), intPozn As String = e.Argument(34),
-            varCount As Integer = e.Argument(35), cenaBezDPH As String = e.Argument(36), cenaSnizene As String = e.Argument(37),
-            cenaVyssi As String = e.Argument(38), cenaVysokaDPH As String = e.Argument(39), firma As String = New CisFirmyFunkce().dejFirmu(e.Argument(40))
+            dphRow As Integer = e.Argument(35), kodDph0 As String = e.Argument(36), kodDph1 As String = e.Argument(37),
+            kodDph2 As String = e.Argument(38), kodDphHigh As String = e.Argument(39), firma As String = New CisFirmyFunkce().dejFirmu(e.Argument(40))
 
             ' The company record is split on ';'. A non-empty field 0 replaces the ICO and a
             ' non-empty field 1 replaces the database. Empty fields keep the form values.
             If Not firma.Equals("") Then
                 Dim firmaData As String() = firma.Split(";"c)
-                If firmaData.Length > 0 AndAlso Not firmaData(0).Equals("") Then dicZak = firmaData(0)
+                If firmaData.Length > 0 AndAlso Not firmaData(0).Equals("") Then icFirm = firmaData(0)
                 If firmaData.Length > 1 AndAlso Not firmaData(1).Equals("") Then dotazDB = firmaData(1)
             End If
 
@@ -119,7 +119,7 @@ Public Class SaveVydej
             Dim funkHead As Integer = e.Argument(54) : headRow.Add(funkHead)
             Dim radek As Integer = e.Argument(55) : headRow.Add(radek)
             Dim formatDatum As String = e.Argument(56), zaokr As String = e.Argument(57), skladCeln As String = e.Argument(58),
-            rowICO As Integer = e.Argument(59), vynecha As Boolean = e.Argument(60)
+            rowICO As Integer = e.Argument(59), vynechRowBezKodu As Boolean = e.Argument(60)
 
             Dim zapis As String
 
@@ -157,7 +157,7 @@ Public Class SaveVydej
                         writer.WriteAttributeString("note", "Import výdejky draraLio")
                         writer.WriteAttributeString("version", "2.0")
                         writer.WriteAttributeString("application", "Import dokladu")
-                        writer.WriteAttributeString("ico", dicZak)
+                        writer.WriteAttributeString("ico", icFirm)
                         ' & binds looser than +, so the first document gets "vyd1".
                         writer.WriteAttributeString("id", "vyd" & n + 1)
 
@@ -277,8 +277,8 @@ Public Class SaveVydej
 
                         ' Rows are trimmed only from the last document. maxRadku 49 with 3 cut
                         ' rows ends at row 46.
-                        If n = maxRadkuHead And uzavezeniDokl > 0 Then
-                            maxRadku = maxRadku - uzavezeniDokl
+                        If n = maxRadkuHead And orezRadku > 0 Then
+                            maxRadku = maxRadku - orezRadku
                         End If
 
                         ' A document's rows must be contiguous. The loop stops at the first row
@@ -290,15 +290,15 @@ Public Class SaveVydej
                             Dim colIndex As Boolean = True
                             ' When a document-number column is set, only rows whose value equals
                             ' TBDokl are written.
-                            If celkemRowDokl > -1 AndAlso cisFakTxt <> data(celkemRowDokl, i) Then colIndex = False
+                            If doklRow > -1 AndAlso doklTxt <> data(doklRow, i) Then colIndex = False
                             Dim novaCena As Boolean = True
                             ' With this option, rows whose quantity is empty or not above zero are
                             ' skipped.
-                            If cenaBezDPHLekRowBool AndAlso mnozStavRow > -1 Then
+                            If vynechRowBezMn AndAlso mnozStavRow > -1 Then
                                 If data(mnozStavRow, i) = "" Then novaCena = False
                                 If cis.DejCisloVypocet(data(mnozStavRow, i)) <= 0 Then novaCena = False
                             End If
-                            If kodZasRow > -1 AndAlso (data(kodZasRow, i).Equals(String.Empty) And vynecha) Then colIndex = False
+                            If kodZasRow > -1 AndAlso (data(kodZasRow, i).Equals(String.Empty) And vynechRowBezKodu) Then colIndex = False
                             If colIndex And novaCena Then
                                 writer.WriteStartElement("vyd", "vydejkaItem", Nothing)
                                 If kodZasRow > -1 Or eanZasRow > -1 Then
@@ -374,7 +374,7 @@ Public Class SaveVydej
                                 End If
 
                                 ' Only the first filled price column is written, in the order
-                                ' zero-VAT, reduced, total, high. unitPrice is added whenever its
+                                ' zero-VAT, reduced, second reduced, high. unitPrice is added whenever its
                                 ' column is filled. homeCurrency is written even when empty.
                                 Dim homeCurrencyC As Boolean = False
                                 writer.WriteStartElement("vyd", "homeCurrency", Nothing)
@@ -390,9 +390,9 @@ Public Class SaveVydej
                                     writer.WriteEndElement()
                                     homeCurrencyC = True
                                 End If
-                                If celkemRow > -1 AndAlso (data(celkemRow, i) <> "" And homeCurrencyC = False) Then
+                                If cenaSniz2Row > -1 AndAlso (data(cenaSniz2Row, i) <> "" And homeCurrencyC = False) Then
                                     writer.WriteStartElement("typ", "price", Nothing)
-                                    writer.WriteValue(cis.DejCisloPohoda(data(celkemRow, i)))
+                                    writer.WriteValue(cis.DejCisloPohoda(data(cenaSniz2Row, i)))
                                     writer.WriteEndElement()
                                     homeCurrencyC = True
                                 End If
@@ -416,17 +416,17 @@ Public Class SaveVydej
                                 ' first.
                                 If CDbl(cenaBezDPHRow) > -1 AndAlso data(cenaBezDPHRow, i) <> "" Then rate = "none"
                                 If CDbl(cenaSnizRow) > -1 AndAlso data(cenaSnizRow, i) <> "" Then rate = "low"
-                                If celkemRow > -1 AndAlso data(celkemRow, i) <> "" Then rate = "third"
+                                If cenaSniz2Row > -1 AndAlso data(cenaSniz2Row, i) <> "" Then rate = "third"
                                 If CDbl(cenaVSRow) > -1 AndAlso data(cenaVSRow, i) <> "" Then rate = "high"
 
                                 ' Fallback: the rate-code column is compared with the four form
                                 ' codes, and the last match wins. If nothing matches, no rateVAT
                                 ' element is written.
-                                If rate = "" And varCount > -1 AndAlso data(varCount, i) <> "" Then
-                                    If cenaBezDPH = data(varCount, i) Then rate = "none"
-                                    If cenaSnizene = data(varCount, i) Then rate = "low"
-                                    If cenaVyssi = data(varCount, i) Then rate = "third"
-                                    If cenaVysokaDPH = data(varCount, i) Then rate = "high"
+                                If rate = "" And dphRow > -1 AndAlso data(dphRow, i) <> "" Then
+                                    If kodDph0 = data(dphRow, i) Then rate = "none"
+                                    If kodDph1 = data(dphRow, i) Then rate = "low"
+                                    If kodDph2 = data(dphRow, i) Then rate = "third"
+                                    If kodDphHigh = data(dphRow, i) Then rate = "high"
                                 End If
 
                                 If rate <> "" Then
