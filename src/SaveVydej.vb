@@ -105,19 +105,19 @@ Public Class SaveVydej
                 If firmaData.Length > 1 AndAlso Not firmaData(1).Equals("") Then dotazDB = firmaData(1)
             End If
 
-            Dim nahled As Boolean = e.Argument(41), xmlSoubor As Boolean = e.Argument(42), sql As String = e.Argument(43), start As Integer = e.Argument(44),
-            logFile As String = e.Argument(45), logFileBool As Boolean = e.Argument(46), headRow As New List(Of Integer)
-            ' row1 is the column that groups data rows into documents. Both the start-row search
+            Dim nahled As Boolean = e.Argument(41), xmlSoubor As Boolean = e.Argument(42), vybSoubor As String = e.Argument(43), start As Integer = e.Argument(44),
+            headTxt As String = e.Argument(45), headBool As Boolean = e.Argument(46), headRow As New List(Of Integer)
+            ' rowCisDokl is the column that groups data rows into documents. Both the start-row search
             ' and the loop exit below compare on it.
-            Dim row1 As Integer = e.Argument(47) : headRow.Add(row1)
-            Dim row2 As Integer = e.Argument(48) : headRow.Add(row2)
-            Dim row3 As Integer = e.Argument(49) : headRow.Add(row3)
-            Dim row4 As Integer = e.Argument(50) : headRow.Add(row4)
-            Dim row5 As Integer = e.Argument(51) : headRow.Add(row5)
-            Dim row6 As Integer = e.Argument(52) : headRow.Add(row6)
-            Dim rowCasNakup As Integer = e.Argument(53) : headRow.Add(rowCasNakup)
-            Dim funkHead As Integer = e.Argument(54) : headRow.Add(funkHead)
-            Dim radek As Integer = e.Argument(55) : headRow.Add(radek)
+            Dim rowCisDokl As Integer = e.Argument(47) : headRow.Add(rowCisDokl)
+            Dim rowVarSym As Integer = e.Argument(48) : headRow.Add(rowVarSym)
+            Dim rowDatVys As Integer = e.Argument(49) : headRow.Add(rowDatVys)
+            Dim rowDatObj As Integer = e.Argument(50) : headRow.Add(rowDatObj)
+            Dim rowDatSplat As Integer = e.Argument(51) : headRow.Add(rowDatSplat)
+            Dim rowText As Integer = e.Argument(52) : headRow.Add(rowText)
+            Dim rowZpuUhr As Integer = e.Argument(53) : headRow.Add(rowZpuUhr)
+            Dim rowStred As Integer = e.Argument(54) : headRow.Add(rowStred)
+            Dim rowZak As Integer = e.Argument(55) : headRow.Add(rowZak)
             Dim formatDatum As String = e.Argument(56), zaokr As String = e.Argument(57), skladCeln As String = e.Argument(58),
             rowICO As Integer = e.Argument(59), vynechRowBezKodu As Boolean = e.Argument(60)
 
@@ -128,9 +128,9 @@ Public Class SaveVydej
 
             Dim dataHead As New List(Of List(Of String))
             ' With an XML source, the list is replaced by the one GetHeadXml builds, so a header
-            ' loaded from logFile is dropped.
-            If Not logFile.Equals(String.Empty) Then dataHead.Add(LoadFile.GetHead(logFile))
-            If xmlSoubor Then dataHead = LoadFile.GetHeadXml(data, headRow, row1)
+            ' loaded from headTxt is dropped.
+            If Not headTxt.Equals(String.Empty) Then dataHead.Add(LoadFile.GetHead(headTxt))
+            If xmlSoubor Then dataHead = LoadFile.GetHeadXml(data, headRow, rowCisDokl)
             Dim datum As New DateWork
             ' The month and day are zero-padded, giving the yyyy-MM-dd form used for the document
             ' date.
@@ -139,7 +139,7 @@ Public Class SaveVydej
             ' With the header option off, exactly one document is written. With it on but no
             ' header rows loaded, maxRadkuHead is -1, the loop never runs, and the result stays
             ' True.
-            If logFileBool = False Then maxRadkuHead = 0
+            If headBool = False Then maxRadkuHead = 0
 
             For n As Integer = 0 To maxRadkuHead
                 If Not IsNothing(data) Then
@@ -170,20 +170,20 @@ Public Class SaveVydej
                         writer.WriteStartElement("vyd", "vydejkaHeader", Nothing)
                         '---Datum uskutečnění zasilatele=========
                         Dim datumDokl As String = ""
-                        ' The document date comes from header column row3. When that column is
+                        ' The document date comes from header column rowDatVys. When that column is
                         ' missing or yields "", today's date is used.
-                        If logFileBool AndAlso (row3 > -1 And dataHead(n).Count > row3) Then _
-                            datumDokl = datum.DejDatum(dataHead(n)(row3), formatDatum, "-", "rmd")
+                        If headBool AndAlso (rowDatVys > -1 And dataHead(n).Count > rowDatVys) Then _
+                            datumDokl = datum.DejDatum(dataHead(n)(rowDatVys), formatDatum, "-", "rmd")
                         If datumDokl.Equals(String.Empty) Then datumDokl = todayDatum
                         writer.WriteStartElement("vyd", "date", Nothing)
                         writer.WriteValue(datumDokl)
                         writer.WriteEndElement()
 
                         '----- Datum objednávky zasilatele ==========================
-                        If logFileBool AndAlso row4 > 0 AndAlso dataHead(n).Count > row4 AndAlso Not dataHead(n)(row4).Equals(String.Empty) Then
-                            ' Unlike the other header columns, this one requires row4 > 0, so the
+                        If headBool AndAlso rowDatObj > 0 AndAlso dataHead(n).Count > rowDatObj AndAlso Not dataHead(n)(rowDatObj).Equals(String.Empty) Then
+                            ' Unlike the other header columns, this one requires rowDatObj > 0, so the
                             ' first column is never read as the order date.
-                            datumDokl = datum.DejDatum(dataHead(n)(row4), formatDatum, "-", "rmd")
+                            datumDokl = datum.DejDatum(dataHead(n)(rowDatObj), formatDatum, "-", "rmd")
                             If Not datumDokl.Equals(String.Empty) Then
                                 writer.WriteStartElement("vyd", "dateOrder", Nothing)
                                 writer.WriteValue(datumDokl)
@@ -193,8 +193,8 @@ Public Class SaveVydej
 
                         '--- Název objednávky dokladu
                         Dim cisObj As String = String.Empty
-                        If logFileBool AndAlso (row6 > -1 And dataHead(n).Count > row6) Then _
-                            cisObj = dataHead(n)(row6)
+                        If headBool AndAlso (rowText > -1 And dataHead(n).Count > rowText) Then _
+                            cisObj = dataHead(n)(rowText)
                         ' A missing or empty header value falls back to the fixed text.
                         If cisObj.Equals(String.Empty) Then cisObj = "Výdejka - import dokladu"
                         writer.WriteStartElement("vyd", "text", Nothing)
@@ -205,7 +205,7 @@ Public Class SaveVydej
                         ' An ICO taken from the header takes precedence. The selected address id
                         ' is written only when no ICO partner was written, so partnerIdentity
                         ' appears at most once.
-                        If logFileBool AndAlso (rowICO > -1 And dataHead(n).Count > rowICO) Then
+                        If headBool AndAlso (rowICO > -1 And dataHead(n).Count > rowICO) Then
                             writer.WriteStartElement("vyd", "partnerIdentity", Nothing)
                             writer.WriteStartElement("typ", "address", Nothing)
                             writer.WriteAttributeString("linkToAddress", "true")
@@ -227,7 +227,7 @@ Public Class SaveVydej
                         If Not zakUkol.Equals(String.Empty) Then contract = zakUkol
                         ' When the header column exists, its value replaces the form value even if
                         ' it is empty, and an empty value leaves the contract out.
-                        If logFileBool AndAlso (radek > -1 And dataHead(n).Count > radek) Then contract = dataHead(n)(radek)
+                        If headBool AndAlso (rowZak > -1 And dataHead(n).Count > rowZak) Then contract = dataHead(n)(rowZak)
                         If contract <> "" Then
                             writer.WriteStartElement("vyd", "contract", Nothing)
                             writer.WriteStartElement("typ", "ids", Nothing)
@@ -239,7 +239,7 @@ Public Class SaveVydej
                         If Not stred.Equals(String.Empty) Then centre = stred
                         ' Same precedence as the contract: the header cell overrides the form
                         ' value, including when it is empty.
-                        If logFileBool AndAlso (funkHead > -1 And dataHead(n).Count > funkHead) Then centre = dataHead(n)(funkHead)
+                        If headBool AndAlso (rowStred > -1 And dataHead(n).Count > rowStred) Then centre = dataHead(n)(rowStred)
                         If centre <> "" Then
                             writer.WriteStartElement("vyd", "centre", Nothing)
                             writer.WriteStartElement("typ", "ids", Nothing)
@@ -263,12 +263,12 @@ Public Class SaveVydej
                         writer.WriteStartElement("vyd", "vydejkaDetail", Nothing)
 
                         Dim startRow As Integer = 0
-                        ' With several headers, a document starts at the first row whose row1
-                        ' value equals its header's row1 value. If no row matches, it starts at
+                        ' With several headers, a document starts at the first row whose rowCisDokl
+                        ' value equals its header's rowCisDokl value. If no row matches, it starts at
                         ' row 0.
                         If dataHead.Count > 1 Then
                             For j = 0 To data.GetLength(1) - 1
-                                If dataHead(n)(row1).ToString.Equals(data(row1, j).ToString) Then
+                                If dataHead(n)(rowCisDokl).ToString.Equals(data(rowCisDokl, j).ToString) Then
                                     startRow = j
                                     Exit For
                                 End If
@@ -285,8 +285,8 @@ Public Class SaveVydej
                         ' whose group value is non-empty and different, while an empty group cell
                         ' continues the current document.
                         For i = startRow To maxRadku
-                            If logFileBool And xmlSoubor AndAlso row1 > -1 AndAlso Not (data(row1, i).Equals(String.Empty) _
-                                    Or dataHead(n)(row1).ToString.Equals(data(row1, i).ToString)) Then Exit For
+                            If headBool And xmlSoubor AndAlso rowCisDokl > -1 AndAlso Not (data(rowCisDokl, i).Equals(String.Empty) _
+                                    Or dataHead(n)(rowCisDokl).ToString.Equals(data(rowCisDokl, i).ToString)) Then Exit For
                             Dim colIndex As Boolean = True
                             ' When a document-number column is set, only rows whose value equals
                             ' TBDokl are written.
