@@ -287,19 +287,19 @@ Public Class SaveVydej
                         For i = startRow To maxRadku
                             If headBool And xmlSoubor AndAlso rowCisDokl > -1 AndAlso Not (data(rowCisDokl, i).Equals(String.Empty) _
                                     Or dataHead(n)(rowCisDokl).ToString.Equals(data(rowCisDokl, i).ToString)) Then Exit For
-                            Dim colIndex As Boolean = True
+                            Dim zapsatRadek As Boolean = True
                             ' When a document-number column is set, only rows whose value equals
                             ' TBDokl are written.
-                            If doklRow > -1 AndAlso doklTxt <> data(doklRow, i) Then colIndex = False
-                            Dim novaCena As Boolean = True
+                            If doklRow > -1 AndAlso doklTxt <> data(doklRow, i) Then zapsatRadek = False
+                            Dim maMnozstvi As Boolean = True
                             ' With this option, rows whose quantity is empty or not above zero are
                             ' skipped.
                             If vynechRowBezMn AndAlso mnozStavRow > -1 Then
-                                If data(mnozStavRow, i) = "" Then novaCena = False
-                                If cis.DejCisloVypocet(data(mnozStavRow, i)) <= 0 Then novaCena = False
+                                If data(mnozStavRow, i) = "" Then maMnozstvi = False
+                                If cis.DejCisloVypocet(data(mnozStavRow, i)) <= 0 Then maMnozstvi = False
                             End If
-                            If kodZasRow > -1 AndAlso (data(kodZasRow, i).Equals(String.Empty) And vynechRowBezKodu) Then colIndex = False
-                            If colIndex And novaCena Then
+                            If kodZasRow > -1 AndAlso (data(kodZasRow, i).Equals(String.Empty) And vynechRowBezKodu) Then zapsatRadek = False
+                            If zapsatRadek And maMnozstvi Then
                                 writer.WriteStartElement("vyd", "vydejkaItem", Nothing)
                                 If kodZasRow > -1 Or eanZasRow > -1 Then
                                     writer.WriteStartElement("vyd", "stockItem", Nothing)
