@@ -20,7 +20,7 @@ Public Class SaveInventura
             Dim pnazData As String = e.Argument(3)
             Dim pNazUziv As String = e.Argument(4)
             Dim pHeslUziv As String = e.Argument(5)
-            Dim pOdRow As Integer = e.Argument(6)
+            Dim pMaxRow As Integer = e.Argument(6)
             Dim sekce As String = e.Argument(7)
             Dim pSkladKod As Integer = e.Argument(8)
             Dim pEan As Integer = e.Argument(9)
@@ -28,10 +28,10 @@ Public Class SaveInventura
             Dim pPocet As Integer = e.Argument(11)
             Dim pMj As Integer = e.Argument(12)
             Dim pVynRowBezMnoz As Boolean = e.Argument(15)      ' vynechat řádky bez množství
-            Dim pCutSech As String = e.Argument(20)
-            Dim pCorrectRow As Integer = e.Argument(21)
-            Dim pCorrectDodDok As String = e.Argument(22)
-            Dim pCorrectSklad As String = e.Argument(23)
+            Dim pCutRow As String = e.Argument(20)
+            Dim pSloupDokl As Integer = e.Argument(21)
+            Dim pCisDokl As String = e.Argument(22)
+            Dim pSloupSklad As String = e.Argument(23)
             Dim pAdresa As Boolean = e.Argument(24) > 0
             Dim pIndAdresa As String = e.Argument(25)
             Dim pNazOdb As String = e.Argument(26)
@@ -97,11 +97,11 @@ Public Class SaveInventura
             ' One document is written per header row. Without the header option there is always
             ' exactly one pass, with sl = 0. With the option on but no header rows, the loop does
             ' not run at all and the result stays True.
-            Dim sloupecSmer As Integer = p2dHead.Count - 1
+            Dim maxRadkuHead As Integer = p2dHead.Count - 1
             If pHeadCsv = False Then
-                sloupecSmer = 0
+                maxRadkuHead = 0
             End If
-            For sl = 0 To sloupecSmer
+            For sl = 0 To maxRadkuHead
                 If Not IsNothing(p2dField) Then
                     Dim ReportPohoda As String
                     ' Every group writes to the same file, xml\<sekce>.xml, so each group's file
@@ -214,10 +214,10 @@ Public Class SaveInventura
                         ' The trailing rows to cut are removed only for the last group, because
                         ' only that group reaches the end of the grid. For example, 100 rows with
                         ' a cut of 2 gives a last index of 99 - 2 = 97.
-                        If sl = sloupecSmer And pCutSech > 0 Then
-                            pOdRow = pOdRow - pCutSech
+                        If sl = maxRadkuHead And pCutRow > 0 Then
+                            pMaxRow = pMaxRow - pCutRow
                         End If
-                        For x = startRADInventura To pOdRow
+                        For x = startRADInventura To pMaxRow
                             ' A group ends at the first row whose key is non-empty and different
                             ' from this group's key. Rows with an empty key stay in the current
                             ' group. Groups must therefore be contiguous in the grid.
@@ -231,8 +231,8 @@ Public Class SaveInventura
                             Dim ProveditExportRadku = True
                             ' When a document-number column is set, only rows whose value equals
                             ' the entered number exactly are exported.
-                            If pCorrectRow > -1 Then
-                                If Not pCorrectDodDok = p2dField(pCorrectRow, x) Then
+                            If pSloupDokl > -1 Then
+                                If Not pCisDokl = p2dField(pSloupDokl, x) Then
                                     ProveditExportRadku = False
                                 End If
                             End If
@@ -264,7 +264,7 @@ Public Class SaveInventura
                                     writerInventura.WriteStartElement("typ", "ids", Nothing)
                                     ' A per-row store may replace the form's store for this item
                                     ' only.
-                                    If pCorrectSklad > -1 Then pSklad = LoadF.DejSklad((p2dField(pCorrectSklad, x)))
+                                    If pSloupSklad > -1 Then pSklad = LoadF.DejSklad(p2dField(pSloupSklad, x))
                                     writerInventura.WriteValue(pSklad)
                                     writerInventura.WriteEndElement()
                                     writerInventura.WriteEndElement()
