@@ -32,17 +32,17 @@ Public Class SaveInventura
             Dim pSloupDokl As Integer = e.Argument(21)
             Dim pCisDokl As String = e.Argument(22)
             Dim pSloupSklad As String = e.Argument(23)
-            Dim pAdresa As Boolean = e.Argument(24) > 0
+            Dim pJsouAdresy As Boolean = e.Argument(24) > 0
             Dim pIndAdresa As String = e.Argument(25)
             Dim pNazOdb As String = e.Argument(26)
-            Dim pTelOdb As String = e.Argument(27)
-            Dim pZak As String = e.Argument(28)
-            Dim pCompany As String = e.Argument(29)
-            Dim pProvoz As String = e.Argument(30)
+            Dim pObecOdb As String = e.Argument(27)
+            Dim pPscOdb As String = e.Argument(28)
+            Dim pUliceOdb As String = e.Argument(29)
+            Dim pIcOdb As String = e.Argument(30)
             Dim pSklad As String = e.Argument(31)
             Dim pStred As String = e.Argument(32)
-            Dim pCinnost As String = e.Argument(33)
-            Dim pText As String = e.Argument(34)
+            Dim pZak As String = e.Argument(33)
+            Dim pPoznamka As String = e.Argument(34)
             ' The company entry is split on ";". A non-empty first part replaces the IČ and a
             ' non-empty second part replaces the database name.
             Dim pFirma As String = New PJK.CisFirmyFunkce().dejFirmu(e.Argument(35))
@@ -158,8 +158,8 @@ Public Class SaveInventura
                         writerInventura.WriteEndElement()
                         'Zakázka
                         Dim pZakazka As String = ""
-                        If Not pCinnost.Equals(String.Empty) Then
-                            pZakazka = pCinnost
+                        If Not pZak.Equals(String.Empty) Then
+                            pZakazka = pZak
                         End If
                         ' The header row's contract column takes priority over the contract chosen
                         ' on the form.
@@ -192,10 +192,10 @@ Public Class SaveInventura
                         End If
                         'Poznámka
                         writerInventura.WriteStartElement("ilt", "note", Nothing)
-                        If pText = "" Then
+                        If pPoznamka = "" Then
                             writerInventura.WriteValue("Načteno z Importu dokladů draraLio")
                         Else
-                            writerInventura.WriteValue(pText)
+                            writerInventura.WriteValue(pPoznamka)
                         End If
                         writerInventura.WriteEndElement()
                         writerInventura.WriteEndElement()
