@@ -56,10 +56,10 @@ Public Class SaveInventura
                 End If
             End If
             Dim pAutoNazData As Boolean = e.Argument(41)
-            Dim pHead As Boolean = e.Argument(42)
-            Dim pDelSeparatorCsv As String = e.Argument(43)
+            Dim pNeCsv As Boolean = e.Argument(42)
+            Dim pVybSoubor As String = e.Argument(43)
             Dim pStartRowCsv As Integer = e.Argument(44)
-            Dim pNazSlozkaCsv As String = e.Argument(45)
+            Dim pHeadTxt As String = e.Argument(45)
             Dim pHeadCsv As Boolean = e.Argument(46)
             Dim pHead2dField As New List(Of Integer)
             Dim sloupec As Integer = e.Argument(47)
@@ -80,20 +80,20 @@ Public Class SaveInventura
             pHead2dField.Add(sloupec7)
             Dim sloupec8 As Integer = e.Argument(55)
             pHead2dField.Add(sloupec8)
-            Dim pHeadDataText As String = e.Argument(56)
+            Dim pFormatDatum As String = e.Argument(56)
             Dim pVynRowBezKod As Boolean = e.Argument(57)
             Dim p2dHead As New List(Of List(Of String))
             Dim LoadF As New PJK.LoadFile
-            If Not pNazSlozkaCsv.Equals(String.Empty) Then
-                p2dHead.Add(LoadF.GetHead(pNazSlozkaCsv))
+            If Not pHeadTxt.Equals(String.Empty) Then
+                p2dHead.Add(LoadF.GetHead(pHeadTxt))
             End If
-            If pHead Then
+            If pNeCsv Then
                 p2dHead = LoadF.GetHeadXml(p2dField, pHead2dField, sloupec)
             End If
             Dim dw As New PJK.DateWork
             ' The fallback date for the document is today in yyyy-MM-dd form. Month and day are
             ' padded to two digits, so month 3 becomes "03".
-            Dim dfs As String = DateTime.Now.Year & "-" & DateTime.Now.Month.ToString("D2") & "-" & DateTime.Now.Day.ToString("D2")
+            Dim todayDatum As String = DateTime.Now.Year & "-" & DateTime.Now.Month.ToString("D2") & "-" & DateTime.Now.Day.ToString("D2")
             ' One document is written per header row. Without the header option there is always
             ' exactly one pass, with sl = 0. With the option on but no header rows, the loop does
             ' not run at all and the result stays True.
@@ -128,27 +128,27 @@ Public Class SaveInventura
                         writerInventura.WriteStartElement("ilt", "inventoryLists", Nothing)
                         writerInventura.WriteAttributeString("version", "2.0")
                         writerInventura.WriteStartElement("ilt", "inventoryListsHeader", Nothing)
-                        Dim pNazData2 As String = ""
+                        Dim pDatumDokl As String = ""
                         ' A value from the group's header row overrides the default only when that
                         ' column is set and present in the row. Otherwise today's date is used.
                         If pHeadCsv AndAlso (sloupec2 > -1 And p2dHead(sl).Count > sloupec2) Then
-                            pNazData2 = dw.DejDatum(p2dHead(sl)(sloupec2), pHeadDataText, "-", "rmd")
+                            pDatumDokl = dw.DejDatum(p2dHead(sl)(sloupec2), pFormatDatum, "-", "rmd")
                         End If
-                        If pNazData2.Equals(String.Empty) Then
-                            pNazData2 = dfs
+                        If pDatumDokl.Equals(String.Empty) Then
+                            pDatumDokl = todayDatum
                         End If
                         writerInventura.WriteStartElement("ilt", "date", Nothing)
-                        writerInventura.WriteValue(pNazData2)
+                        writerInventura.WriteValue(pDatumDokl)
                         writerInventura.WriteEndElement()
-                        Dim pNazSlozka As String = String.Empty
+                        Dim pTextDokl As String = String.Empty
                         If pHeadCsv AndAlso (sloupec5 > -1 And p2dHead(sl).Count > sloupec5) Then
-                            pNazSlozka = p2dHead(sl)(sloupec5)
+                            pTextDokl = p2dHead(sl)(sloupec5)
                         End If
-                        If pNazSlozka.Equals(String.Empty) Then
-                            pNazSlozka = "Inventurní seznam - import dokladu"
+                        If pTextDokl.Equals(String.Empty) Then
+                            pTextDokl = "Inventurní seznam - import dokladu"
                         End If
                         writerInventura.WriteStartElement("ilt", "text", Nothing)
-                        writerInventura.WriteValue(pNazSlozka)
+                        writerInventura.WriteValue(pTextDokl)
                         writerInventura.WriteEndElement()
                         'Sklad
                         writerInventura.WriteStartElement("ilt", "store", Nothing)
@@ -221,7 +221,7 @@ Public Class SaveInventura
                             ' A group ends at the first row whose key is non-empty and different
                             ' from this group's key. Rows with an empty key stay in the current
                             ' group. Groups must therefore be contiguous in the grid.
-                            If pHeadCsv And pHead Then
+                            If pHeadCsv And pNeCsv Then
                                 If sloupec > -1 Then
                                     If Not (p2dField(sloupec, x).Equals(String.Empty) Or p2dHead(sl)(sloupec).ToString.Equals(p2dField(sloupec, x).ToString)) Then
                                         Exit For
@@ -237,16 +237,16 @@ Public Class SaveInventura
                                 End If
                             End If
                             'Vynechat nulové množství
-                            Dim vynRowBezMn As Boolean = True
+                            Dim maMnozstvi As Boolean = True
                             ' With the option on, a row is skipped if its quantity is empty or
                             ' computes to 0 or less.
                             If pVynRowBezMnoz Then
                                 If pPocet > -1 Then
                                     If p2dField(pPocet, x) = "" Then
-                                        vynRowBezMn = False
+                                        maMnozstvi = False
                                     End If
                                     If (cis.DejCisloVypocet(p2dField(pPocet, x))) <= 0 Then
-                                        vynRowBezMn = False
+                                        maMnozstvi = False
                                     End If
                                 End If
                             End If
@@ -254,7 +254,7 @@ Public Class SaveInventura
                             If pSkladKod > -1 Then
                                 If p2dField(pSkladKod, x).Equals(String.Empty) And pVynRowBezKod Then ProveditExportRadku = False
                             End If
-                            If ProveditExportRadku And vynRowBezMn Then
+                            If ProveditExportRadku And maMnozstvi Then
                                 writerInventura.WriteStartElement("ilt", "inventoryListsItem", Nothing)
                                 ' The stockItem block is written only if a code or EAN column is
                                 ' configured. Otherwise the item has no stock reference.
@@ -443,7 +443,7 @@ Public Class SaveInventura
             parametry(35) = .CBFirma.Text
             'nastaveni pohoda
             parametry(41) = False 'Csv
-            ' pHead in DoWork is on whenever the CSV option is not selected.
+            ' pNeCsv in DoWork is on whenever the CSV option is not selected.
             parametry(42) = Not .RBCsv.Checked
             parametry(43) = .TBVybSou.Text
             parametry(44) = .NUDOdRow.Value
