@@ -9,23 +9,23 @@ Public Class ObsluhaZalozKarty
     ''' original order. Every row is compared with all rows kept so far, so the work grows with the
     ''' square of the row count.
     ''' </summary>
-    Private Function DeleteDupl(ByVal p2d As List(Of PJK.DataZasoby)) As Object
+    Private Function DeleteDupl(ByVal zasoby As List(Of PJK.DataZasoby)) As Object
         Dim ret As New List(Of PJK.DataZasoby)
-        For i As Integer = 0 To p2d.Count - 1
+        For i As Integer = 0 To zasoby.Count - 1
             If ret.Count = 0 Then
-                ret.Add(p2d(i))
+                ret.Add(zasoby(i))
             Else
                 Dim jePrid As Boolean = True
                 For j As Integer = 0 To ret.Count - 1
                     ' A row counts as a duplicate only when all three fields match. Rows that
                     ' differ only in name, price or warehouse still count as duplicates, and the
                     ' later one is dropped.
-                    If p2d(i).Kod = ret(j).Kod And p2d(i).Id = ret(j).Id And p2d(i).Ean = ret(j).Ean Then
+                    If zasoby(i).Kod = ret(j).Kod And zasoby(i).Id = ret(j).Id And zasoby(i).Ean = ret(j).Ean Then
                         jePrid = False
                         Exit For
                     End If
                 Next
-                If jePrid Then ret.Add(p2d(i))
+                If jePrid Then ret.Add(zasoby(i))
 
             End If
         Next
