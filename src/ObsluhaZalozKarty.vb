@@ -83,8 +83,8 @@ Public Class ObsluhaZalozKarty
         Hlavni.Enabled = False
         Dim LFile As New PJK.LoadFile()
         With Hlavni
-            Dim minDat As Integer = .NUDCutRow.Value 'od kolika radku se importuje
-            Dim maxDat As Integer = .NUDOdRow.Value 'do kolika radku se importuje
+            Dim cutRow As Integer = .NUDCutRow.Value 'kolik radku na konci se neimportuje
+            Dim odRow As Integer = .NUDOdRow.Value 'od kolika radku se importuje
             ' Indexed column first, then row, the same order as GVData.item(column, row).
             Dim P2d(.GVData.Columns.Count - 1, .GVData.rows.Count - 1) As String
 
@@ -101,8 +101,8 @@ Public Class ObsluhaZalozKarty
 
                 Next sloup
             Next row
-            ' With 50 grid rows and minDat 3, rows 0 to 46 are read.
-            For i As Integer = 0 To (P2d.GetLength(1) - 1) - minDat 'beze vsech kterym nebylo prirazeno cislo radku pro import
+            ' With 50 grid rows and cutRow 3, rows 0 to 46 are read.
+            For i As Integer = 0 To (P2d.GetLength(1) - 1) - cutRow 'beze vsech kterym nebylo prirazeno cislo radku pro import
                 Dim vt As New PJK.DataZasoby
                 ' Column settings are 1-based, and 0 means the column is not mapped, so each one
                 ' is reduced by 1.
