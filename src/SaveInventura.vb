@@ -62,24 +62,24 @@ Public Class SaveInventura
             Dim pHeadTxt As String = e.Argument(45)
             Dim pHeadCsv As Boolean = e.Argument(46)
             Dim pHead2dField As New List(Of Integer)
-            Dim sloupec As Integer = e.Argument(47)
-            pHead2dField.Add(sloupec)
-            Dim sloupec1 As Integer = e.Argument(48)
-            pHead2dField.Add(sloupec1)
-            Dim sloupec2 As Integer = e.Argument(49)
-            pHead2dField.Add(sloupec2)
-            Dim sloupec3 As Integer = e.Argument(50)
-            pHead2dField.Add(sloupec3)
-            Dim sloupec4 As Integer = e.Argument(51)
-            pHead2dField.Add(sloupec4)
-            Dim sloupec5 As Integer = e.Argument(52)
-            pHead2dField.Add(sloupec5)
-            Dim sloupec6 As Integer = e.Argument(53)
-            pHead2dField.Add(sloupec6)
-            Dim sloupec7 As Integer = e.Argument(54)
-            pHead2dField.Add(sloupec7)
-            Dim sloupec8 As Integer = e.Argument(55)
-            pHead2dField.Add(sloupec8)
+            Dim pSloupCisDokl As Integer = e.Argument(47)
+            pHead2dField.Add(pSloupCisDokl)
+            Dim pSloupVarSym As Integer = e.Argument(48)
+            pHead2dField.Add(pSloupVarSym)
+            Dim pSloupDatVys As Integer = e.Argument(49)
+            pHead2dField.Add(pSloupDatVys)
+            Dim pSloupDatDuzp As Integer = e.Argument(50)
+            pHead2dField.Add(pSloupDatDuzp)
+            Dim pSloupDatSplat As Integer = e.Argument(51)
+            pHead2dField.Add(pSloupDatSplat)
+            Dim pSloupText As Integer = e.Argument(52)
+            pHead2dField.Add(pSloupText)
+            Dim pSloupZpuUhr As Integer = e.Argument(53)
+            pHead2dField.Add(pSloupZpuUhr)
+            Dim pSloupStr As Integer = e.Argument(54)
+            pHead2dField.Add(pSloupStr)
+            Dim pSloupZak As Integer = e.Argument(55)
+            pHead2dField.Add(pSloupZak)
             Dim pFormatDatum As String = e.Argument(56)
             Dim pVynRowBezKod As Boolean = e.Argument(57)
             Dim p2dHead As New List(Of List(Of String))
@@ -88,7 +88,7 @@ Public Class SaveInventura
                 p2dHead.Add(LoadF.GetHead(pHeadTxt))
             End If
             If pNeCsv Then
-                p2dHead = LoadF.GetHeadXml(p2dField, pHead2dField, sloupec)
+                p2dHead = LoadF.GetHeadXml(p2dField, pHead2dField, pSloupCisDokl)
             End If
             Dim dw As New PJK.DateWork
             ' The fallback date for the document is today in yyyy-MM-dd form. Month and day are
@@ -131,8 +131,8 @@ Public Class SaveInventura
                         Dim pDatumDokl As String = ""
                         ' A value from the group's header row overrides the default only when that
                         ' column is set and present in the row. Otherwise today's date is used.
-                        If pHeadCsv AndAlso (sloupec2 > -1 And p2dHead(sl).Count > sloupec2) Then
-                            pDatumDokl = dw.DejDatum(p2dHead(sl)(sloupec2), pFormatDatum, "-", "rmd")
+                        If pHeadCsv AndAlso (pSloupDatVys > -1 And p2dHead(sl).Count > pSloupDatVys) Then
+                            pDatumDokl = dw.DejDatum(p2dHead(sl)(pSloupDatVys), pFormatDatum, "-", "rmd")
                         End If
                         If pDatumDokl.Equals(String.Empty) Then
                             pDatumDokl = todayDatum
@@ -141,8 +141,8 @@ Public Class SaveInventura
                         writerInventura.WriteValue(pDatumDokl)
                         writerInventura.WriteEndElement()
                         Dim pTextDokl As String = String.Empty
-                        If pHeadCsv AndAlso (sloupec5 > -1 And p2dHead(sl).Count > sloupec5) Then
-                            pTextDokl = p2dHead(sl)(sloupec5)
+                        If pHeadCsv AndAlso (pSloupText > -1 And p2dHead(sl).Count > pSloupText) Then
+                            pTextDokl = p2dHead(sl)(pSloupText)
                         End If
                         If pTextDokl.Equals(String.Empty) Then
                             pTextDokl = "Inventurní seznam - import dokladu"
@@ -163,8 +163,8 @@ Public Class SaveInventura
                         End If
                         ' The header row's contract column takes priority over the contract chosen
                         ' on the form.
-                        If pHeadCsv AndAlso (sloupec8 > -1 And p2dHead(sl).Count > sloupec8) Then
-                            pZakazka = p2dHead(sl)(sloupec8)
+                        If pHeadCsv AndAlso (pSloupZak > -1 And p2dHead(sl).Count > pSloupZak) Then
+                            pZakazka = p2dHead(sl)(pSloupZak)
                         End If
                         If Not pZakazka = "" Then
                             writerInventura.WriteStartElement("ilt", "contract", Nothing)
@@ -180,8 +180,8 @@ Public Class SaveInventura
                         End If
                         ' The header row's centre column takes priority over the centre chosen on
                         ' the form.
-                        If pHeadCsv AndAlso (sloupec7 > -1 And p2dHead(sl).Count > sloupec7) Then
-                            pStredisko = p2dHead(sl)(sloupec7)
+                        If pHeadCsv AndAlso (pSloupStr > -1 And p2dHead(sl).Count > pSloupStr) Then
+                            pStredisko = p2dHead(sl)(pSloupStr)
                         End If
                         If pStredisko <> "" Then
                             writerInventura.WriteStartElement("ilt", "centre", Nothing)
@@ -205,7 +205,7 @@ Public Class SaveInventura
                         ' equals this group's key. If no row matches, the start stays at row 0.
                         If p2dHead.Count > 1 Then
                             For a = 0 To p2dField.GetLength(1) - 1
-                                If p2dHead(sl)(sloupec).ToString.Equals(p2dField(sloupec, a).ToString) Then
+                                If p2dHead(sl)(pSloupCisDokl).ToString.Equals(p2dField(pSloupCisDokl, a).ToString) Then
                                     startRADInventura = a
                                     Exit For
                                 End If
@@ -222,8 +222,8 @@ Public Class SaveInventura
                             ' from this group's key. Rows with an empty key stay in the current
                             ' group. Groups must therefore be contiguous in the grid.
                             If pHeadCsv And pNeCsv Then
-                                If sloupec > -1 Then
-                                    If Not (p2dField(sloupec, x).Equals(String.Empty) Or p2dHead(sl)(sloupec).ToString.Equals(p2dField(sloupec, x).ToString)) Then
+                                If pSloupCisDokl > -1 Then
+                                    If Not (p2dField(pSloupCisDokl, x).Equals(String.Empty) Or p2dHead(sl)(pSloupCisDokl).ToString.Equals(p2dField(pSloupCisDokl, x).ToString)) Then
                                         Exit For
                                     End If
                                 End If
